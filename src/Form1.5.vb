@@ -12,11 +12,6 @@ Partial Public Class Form1
 #End Region
 
 #Region "Declare External Dapi function"
-    ''' <summary>
-    ''' Because txt is ByRef, the string expressions passed below go through temporary variables; no
-    ''' caller reads txt back. Every call here passes 5000 as Timeout.
-    ''' </summary>
-    Private Declare Function DapiSpeak Lib "vzdapi.dll" (ByRef txt As String, ByVal Timeout As Integer) As Boolean
 #End Region
 
     Private Sub ListTopWinnersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListTopWinnersToolStripMenuItem.Click

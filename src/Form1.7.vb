@@ -3,7 +3,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function DapiSpeak Lib "vzdapi.dll" (ByRef txt As String, ByVal Timeout As Integer) As Boolean
 
     Private Sub SubtractAPointToSelectedPlayerToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SubtractAPointToSelectedPlayerToolStripMenuItem.Click
         ' The Check Sends button being enabled is what marks a round as still running, so no score

@@ -31,10 +31,6 @@ Partial Public Class Form1
     End Property
   End Class
 
-  Private Declare Function DapiSpeak Lib "vzdapi.dll" ( _
-          ByVal txt As String, ByVal Timeout As Integer) _
-          As Boolean
-
   Private Sub OverrideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OverrideToolStripMenuItem.Click
     ' Both delays are reread from settings on each override, so a changed value applies without a
     ' restart.
