@@ -126,8 +126,10 @@ Partial Public Class Form1
             Dim intItem As Integer
 
             Dim li As ListViewItem
-            ' Names carry a trailing "|" in both names and list, so every lookup must add the same
-            ' suffix or nothing matches.
+            ' names is rebuilt from the list on every draw, so it holds each player not yet drawn
+            ' once. Names carry a trailing "|" in both names and list, so every lookup must add the
+            ' same suffix or nothing matches.
+            names.Clear()
             For Each li In ListView1.Items
                 Dim aname As String = li.SubItems(0).Text
                 Dim AddName As Boolean = list.Contains(aname + "|")

@@ -12,14 +12,19 @@ Public NotInheritable Class Game
 
     Public ReadOnly Form As Form1
 
-    Public Sub New(Optional world As Boolean = True)
+    ''' <summary>Starts the program; a restart keeps the chat, the backup and the saved settings.</summary>
+    Public Sub New(Optional world As Boolean = True, Optional restart As Boolean = False)
         Environment.CurrentDirectory = Application.StartupPath
-        File.Delete("chat.txt")
-        File.Delete("RiddleMeThis.rbu")
-        If world Then File.WriteAllText("chat.txt", "")
-        Riddle_Me_This.My.Settings.Reset()
-        Riddle_Me_This.My.Settings.TalkDelay = 0.1
-        Riddle_Me_This.My.Settings.ESPDelay = 0.1
+        If restart Then
+            Riddle_Me_This.My.Settings.Reload()
+        Else
+            File.Delete("chat.txt")
+            File.Delete("RiddleMeThis.rbu")
+            If world Then File.WriteAllText("chat.txt", "")
+            Riddle_Me_This.My.Settings.Reset()
+            Riddle_Me_This.My.Settings.TalkDelay = 0.1
+            Riddle_Me_This.My.Settings.ESPDelay = 0.1
+        End If
         Form = Riddle_Me_This.My.MyProject.Forms.Form1
         Form.Show()
         Application.DoEvents()
@@ -32,10 +37,15 @@ Public NotInheritable Class Game
         End Get
     End Property
 
-    ''' <summary>The chat's lines from the last one that holds the given text on.</summary>
-    Public Shared Function ChatSince(text As String) As String()
+    ''' <summary>The chat's lines after the last one that holds the given text.</summary>
+    Public Shared Function ChatAfter(text As String) As String()
         Dim lines = Chat
-        Return lines.Skip(Array.FindLastIndex(lines, Function(l) l.Contains(text))).ToArray()
+        Return lines.Skip(Array.FindLastIndex(lines, Function(l) l.Contains(text)) + 1).ToArray()
+    End Function
+
+    ''' <summary>"Host: " before each line: what the host's avatar says in the chat.</summary>
+    Public Shared Function Host(ParamArray lines As String()) As String()
+        Return lines.Select(Function(l) "Host: " & l).ToArray()
     End Function
 
     ''' <summary>A player's side: appends lines to the chat.</summary>
@@ -43,9 +53,23 @@ Public NotInheritable Class Game
         File.AppendAllLines("chat.txt", lines)
     End Sub
 
-    ''' <summary>A mouse click on a control, raised as the control raises it.</summary>
+    ''' <summary>A mouse click on an enabled control, raised as the control raises it.</summary>
     Public Shared Sub Click(control As Control)
+        Assert.True(control.Enabled AndAlso control.Visible, control.Name & " is not there to click")
         Raise(control, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ''' <summary>A click on a menu entry.</summary>
+    Public Shared Sub Choose(item As ToolStripItem)
+        Assert.True(item.Enabled, item.Text & " is disabled")
+        item.PerformClick()
+    End Sub
+
+    ''' <summary>A click on a player's row.</summary>
+    Public Sub ClickRow(index As Integer)
+        Form.ListView1.SelectedItems.Clear()
+        Form.ListView1.Items(index).Selected = True
+        Raise(Form.ListView1, "OnClick", EventArgs.Empty)
     End Sub
 
     Public Shared Sub Raise(target As Object, method As String, e As EventArgs)
@@ -86,10 +110,29 @@ Public NotInheritable Class Game
         Loop
     End Sub
 
+    ''' <summary>Start Game, and the players registered through the chat and Get Registers.</summary>
+    Public Sub StartWith(ParamArray names As String())
+        Click(Form.btnStartGame)
+        Register(names)
+    End Sub
+
     ''' <summary>Players registered through the chat and Get Registers.</summary>
     Public Sub Register(ParamArray names As String())
         Say(names.Select(Function(n) "ESP from " & n & ": $").ToArray())
         Click(Form.btnGetRegisters)
+    End Sub
+
+    ''' <summary>The players' scores, in the list's order, as a backup would give them.</summary>
+    Public Sub Score(ParamArray points As Integer())
+        For i As Integer = 0 To points.Length - 1
+            Form.ListView1.Items(i).SubItems(1).Text = CStr(points(i))
+        Next
+    End Sub
+
+    ''' <summary>Load Riddle, then Send Riddle: the round runs.</summary>
+    Public Sub StartRound()
+        Click(Form.btnNextRound)
+        Click(Form.btnNextRound)
     End Sub
 
     ''' <summary>The player list as "name|points" rows, in its order.</summary>
@@ -98,6 +141,7 @@ Public NotInheritable Class Game
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Timer1.Stop()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next

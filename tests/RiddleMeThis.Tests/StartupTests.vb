@@ -7,7 +7,7 @@ Public Class StartupTests
             Assert.Equal("15", g.Form.lblRounds.Text)
             Assert.True(g.Form.btnStartGame.Enabled)
             Assert.False(g.Form.btnNextRound.Enabled)
-            g.Form.btnNextRound.Enabled = True
+            g.StartWith("Ann")
             Game.Click(g.Form.btnNextRound)
             Assert.Equal("a map", g.Form.rtbAnswer.Text)
             Assert.Equal("I have cities but no houses, forests but no trees," & vbCrLf & "and water but no fish. What am I?", g.Form.rtbRiddle.Text.TrimEnd())
