@@ -43,6 +43,12 @@ Public NotInheritable Class Game
         Return lines.Skip(Array.FindLastIndex(lines, Function(l) l.Contains(text)) + 1).ToArray()
     End Function
 
+    ''' <summary>The chat's last lines.</summary>
+    Public Shared Function LastLines(count As Integer) As String()
+        Dim lines = Chat
+        Return lines.Skip(lines.Length - count).ToArray()
+    End Function
+
     ''' <summary>"Host: " before each line: what the host's avatar says in the chat.</summary>
     Public Shared Function Host(ParamArray lines As String()) As String()
         Return lines.Select(Function(l) "Host: " & l).ToArray()
@@ -67,9 +73,14 @@ Public NotInheritable Class Game
 
     ''' <summary>A click on a player's row.</summary>
     Public Sub ClickRow(index As Integer)
+        SelectRow(index)
+        Raise(Form.ListView1, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Selects only the player's row.</summary>
+    Public Sub SelectRow(index As Integer)
         Form.ListView1.SelectedItems.Clear()
         Form.ListView1.Items(index).Selected = True
-        Raise(Form.ListView1, "OnClick", EventArgs.Empty)
     End Sub
 
     Public Shared Sub Raise(target As Object, method As String, e As EventArgs)
