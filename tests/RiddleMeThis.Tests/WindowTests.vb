@@ -115,6 +115,7 @@ Public Class WindowTests
             Assert.True(g.Form.IsDisposed)
             Riddle_Me_This.My.Settings.Reload()
             Assert.Equal(New Point(40, 50), Riddle_Me_This.My.Settings.WindowPosition)
+            Assert.Equal("$", Riddle_Me_This.My.Settings.RegisterCharacters)
         End Using
     End Sub
 End Class
