@@ -126,9 +126,9 @@ Partial Public Class Form1
             Dim intItem As Integer
 
             Dim li As ListViewItem
-            ' names is rebuilt from the list on every draw, so it holds each player not yet drawn
-            ' once. Names carry a trailing "|" in both names and list, so every lookup must add the
-            ' same suffix or nothing matches.
+            ' Names carry a trailing "|" in both names and list, so every lookup must add the same
+            ' suffix or nothing matches.
+            ' names is rebuilt on every draw, so each player not yet drawn is in it once.
             names.Clear()
             For Each li In ListView1.Items
                 Dim aname As String = li.SubItems(0).Text
