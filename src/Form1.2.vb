@@ -82,70 +82,71 @@ Partial Public Class Form1
             ListView1.Columns.Item(0).Text = "Players " & " " & ListView1.Items.Count
 
             'Initialise Riddles
-            Dim MyReader As New StreamReader("Riddles.txt")
-            Dim strLine, strAnswer As String
-            Dim intRiddleNumber As Integer
-            Dim bFoundRiddle As Boolean
-            Dim arrRiddleLines As New ArrayList
-            Dim critRiddleMeThis As RiddleClass
-            strLine = ""
-            strAnswer = ""
-            bFoundRiddle = False
-            critRiddleMeThis = New RiddleClass
-
-            'Open the riddle file and assign to arraylist
-            Do Until MyReader.EndOfStream
-
-                'Get line
-                strLine = MyReader.ReadLine()
-
-                ' Any line that contains "riddle" in any letter case starts a new riddle, so
-                ' riddle and answer text must not contain that word. Within a riddle, the first
-                ' non-empty line is the answer and the remaining non-empty lines are the riddle
-                ' text.
-                If strLine.ToLower.Contains("riddle") Then
-
-                    'Get a riddle
-                    If arrRiddleLines.Count > 0 Then
-                        ' The entry was added empty when its header was read; it is filled in only
-                        ' when the next header arrives, or after the loop for the last riddle.
-                        critRiddleMeThis = dicRiddles(intRiddleNumber)
-                        critRiddleMeThis.Riddle = arrRiddleLines
-                        critRiddleMeThis.Answer = strAnswer
-                        arrRiddleLines = New ArrayList
-                        strAnswer = ""
-                        bFoundRiddle = False
-                    End If
-                    critRiddleMeThis = New RiddleClass
-
-                    ' The number is the second space-separated word with "]" trimmed off, so
-                    ' "[Riddle 12]" gives 12. It is converted to Integer here, so a non-numeric
-                    ' word throws. A repeated number makes the Add below throw.
-                    intRiddleNumber = strLine.Split(" ")(1).Trim("]")
-                    dicRiddles.Add(intRiddleNumber, critRiddleMeThis)
-                ElseIf strLine <> "" Then
-                    If bFoundRiddle = False Then
-                        strAnswer = strLine
-                        bFoundRiddle = True
-                    Else
-                        arrRiddleLines.Add(strLine)
-                    End If
-                End If
-
-            Loop
-
-            'Get final riddle, then save it to our dictionary
-            If arrRiddleLines.Count > 0 Then
-                critRiddleMeThis = dicRiddles(intRiddleNumber)
-                critRiddleMeThis.Riddle = arrRiddleLines
-                critRiddleMeThis.Answer = strAnswer
-                arrRiddleLines = New ArrayList
+            Using MyReader As New StreamReader(Application.StartupPath & "\Riddles.txt")
+                Dim strLine, strAnswer As String
+                Dim intRiddleNumber As Integer
+                Dim bFoundRiddle As Boolean
+                Dim arrRiddleLines As New ArrayList
+                Dim critRiddleMeThis As RiddleClass
+                strLine = ""
                 strAnswer = ""
                 bFoundRiddle = False
-            End If
+                critRiddleMeThis = New RiddleClass
 
-            'We@re done
-            MyReader.Close()
+                'Open the riddle file and assign to arraylist
+                Do Until MyReader.EndOfStream
+
+                    'Get line
+                    strLine = MyReader.ReadLine()
+
+                    ' Any line that contains "riddle" in any letter case starts a new riddle, so
+                    ' riddle and answer text must not contain that word. Within a riddle, the first
+                    ' non-empty line is the answer and the remaining non-empty lines are the riddle
+                    ' text.
+                    If strLine.ToLower.Contains("riddle") Then
+
+                        'Get a riddle
+                        If arrRiddleLines.Count > 0 Then
+                            ' The entry was added empty when its header was read; it is filled in only
+                            ' when the next header arrives, or after the loop for the last riddle.
+                            critRiddleMeThis = dicRiddles(intRiddleNumber)
+                            critRiddleMeThis.Riddle = arrRiddleLines
+                            critRiddleMeThis.Answer = strAnswer
+                            arrRiddleLines = New ArrayList
+                            strAnswer = ""
+                            bFoundRiddle = False
+                        End If
+                        critRiddleMeThis = New RiddleClass
+
+                        ' The number is the second space-separated word with "]" trimmed off, so
+                        ' "[Riddle 12]" gives 12. It is converted to Integer here, so a non-numeric
+                        ' word throws. A repeated number makes the Add below throw.
+                        intRiddleNumber = strLine.Split(" ")(1).Trim("]")
+                        dicRiddles.Add(intRiddleNumber, critRiddleMeThis)
+                    ElseIf strLine <> "" Then
+                        If bFoundRiddle = False Then
+                            strAnswer = strLine
+                            bFoundRiddle = True
+                        Else
+                            arrRiddleLines.Add(strLine)
+                        End If
+                    End If
+
+                Loop
+
+                'Get final riddle, then save it to our dictionary
+                If arrRiddleLines.Count > 0 Then
+                    critRiddleMeThis = dicRiddles(intRiddleNumber)
+                    critRiddleMeThis.Riddle = arrRiddleLines
+                    critRiddleMeThis.Answer = strAnswer
+                    arrRiddleLines = New ArrayList
+                    strAnswer = ""
+                    bFoundRiddle = False
+                End If
+
+                'We@re done
+                MyReader.Close()
+            End Using
 
         End If
     End Sub
@@ -370,25 +371,27 @@ Partial Public Class Form1
         ListView1.Columns.Item(0).Text = "Players " & " " & ListView1.Items.Count
 
         Try
-            swWriter = IO.File.CreateText("RiddleMeThis.rbu")
+            swWriter = IO.File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
+            Using swWriter
 
-            'Save the players
-            strUData = ""
-            strUInfo = ""
-            For intLoopCount = 0 To ListView1.Items.Count - 1
-                itmCurrentItem = ListView1.Items(intLoopCount)
-                ' Each line of the file is name|points|third column|, always ending with a pipe.
-                ' The fourth column is not written. The file is recreated on every save, so it
-                ' holds only the current list.
-                strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
-                                 itmCurrentItem.SubItems.Item(1).Text & "|" & _
-                                 itmCurrentItem.SubItems.Item(2).Text & "|"
-                strUInfo = strUData
-                swWriter.WriteLine(strUInfo)
-            Next
+                'Save the players
+                strUData = ""
+                strUInfo = ""
+                For intLoopCount = 0 To ListView1.Items.Count - 1
+                    itmCurrentItem = ListView1.Items(intLoopCount)
+                    ' Each line of the file is name|points|third column|, always ending with a pipe.
+                    ' The fourth column is not written. The file is recreated on every save, so it
+                    ' holds only the current list.
+                    strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
+                                     itmCurrentItem.SubItems.Item(1).Text & "|" & _
+                                     itmCurrentItem.SubItems.Item(2).Text & "|"
+                    strUInfo = strUData
+                    swWriter.WriteLine(strUInfo)
+                Next
 
-            'Close the file after being done "torturing it"
-            swWriter.Close()
+                'Close the file after being done "torturing it"
+                swWriter.Close()
+            End Using
         Catch oError As Exception
             MessageBox.Show(oError.Message)
         End Try
@@ -461,7 +464,7 @@ Partial Public Class Form1
 
                 'find the player in listview with points
                 Dim itmString As ListViewItem
-                itmString = lvTmp.FindItemWithText(alPointSort(intSoftCount).ToString)
+                itmString = FindItemWithScore(lvTmp, alPointSort(intSoftCount))
 
                 lvTmp.Items.RemoveAt(itmString.Index)
 
@@ -569,22 +572,24 @@ Partial Public Class Form1
         Try
             ' The file is rewritten in the new sort order, so the saved order follows the last
             ' column click.
-            swWriter = IO.File.CreateText("RiddleMeThis.rbu")
+            swWriter = IO.File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
+            Using swWriter
 
-            'Save the players
-            strUData = ""
-            strUInfo = ""
-            For intLoop = 0 To ListView1.Items.Count - 1
-                itmCurrentItem = ListView1.Items(intLoop)
-                strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
-                                 itmCurrentItem.SubItems.Item(1).Text & "|" & _
-                                 itmCurrentItem.SubItems.Item(2).Text & "|"
-                strUInfo = strUData
-                swWriter.WriteLine(strUInfo)
-            Next
+                'Save the players
+                strUData = ""
+                strUInfo = ""
+                For intLoop = 0 To ListView1.Items.Count - 1
+                    itmCurrentItem = ListView1.Items(intLoop)
+                    strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
+                                     itmCurrentItem.SubItems.Item(1).Text & "|" & _
+                                     itmCurrentItem.SubItems.Item(2).Text & "|"
+                    strUInfo = strUData
+                    swWriter.WriteLine(strUInfo)
+                Next
 
-            'Close the file after being done "torturing it"
-            swWriter.Close()
+                'Close the file after being done "torturing it"
+                swWriter.Close()
+            End Using
         Catch oError As Exception
             MessageBox.Show(oError.Message)
         End Try

@@ -261,22 +261,23 @@ Partial Public Class Form1
         Try
             ' The backup is rewritten in full after deleting, so Recover does not bring deleted
             ' players back.
-            Dim w As StreamWriter = File.CreateText("RiddleMeThis.rbu")
-            Dim line, lineR As String
-            line = ""
-            lineR = ""
+            Using w As StreamWriter = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
+                Dim line, lineR As String
+                line = ""
+                lineR = ""
 
-            For j As Integer = 0 To ListView1.Items.Count - 1
-                Dim lliitem As ListViewItem = ListView1.Items(j)
-                ' Each record is name|col1|col2| with a trailing "|". Recover reads only the first
-                ' three fields, so "abc|5|2|" gives "abc", "5" and "2".
-                line = lliitem.Text & "|" & lliitem.SubItems(1).Text & "|" & lliitem.SubItems(2).Text & "|"
-                lineR = line
-                w.WriteLine(lineR)
+                For j As Integer = 0 To ListView1.Items.Count - 1
+                    Dim lliitem As ListViewItem = ListView1.Items(j)
+                    ' Each record is name|col1|col2| with a trailing "|". Recover reads only the first
+                    ' three fields, so "abc|5|2|" gives "abc", "5" and "2".
+                    line = lliitem.Text & "|" & lliitem.SubItems(1).Text & "|" & lliitem.SubItems(2).Text & "|"
+                    lineR = line
+                    w.WriteLine(lineR)
 
-            Next
-            'Close StreamWriter
-            w.Close()
+                Next
+                'Close StreamWriter
+                w.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -308,7 +309,7 @@ Partial Public Class Form1
                 Dim somelvi As ListViewItem = New ListViewItem
 
                 ' A line with fewer than two "|" has no d(1) or d(2) and throws. Earlier lines
-                ' stay loaded, later ones are skipped, and the controls below are still enabled.
+                ' stay loaded, later ones are skipped, and the recovery stops there.
                 d = lineR.Split("|")
                 somelvi.Text = d(0).ToString
 
@@ -320,6 +321,7 @@ Partial Public Class Form1
             f.Close()
         Catch ex As Exception
             MessageBox.Show("Error reading file." + ex.Message)
+            Exit Sub
         End Try
         btnStartGame.Enabled = False
         RecoverToolStripMenuItem.Enabled = False
@@ -340,8 +342,9 @@ Partial Public Class Form1
         lblRounds.Text = My.Settings.Rounds
         lblRound.Text = My.Settings.currentRound
         ' Holds only the riddles not yet used, because LoadRiddle removes each one before storing
-        ' the rest.
-        dicRiddles = DeserializedDictionary(My.Settings.Riddles)
+        ' the rest. Start Game empties it, so until the first Load Riddle all riddles loaded at
+        ' start-up stay.
+        If My.Settings.Riddles <> "" Then dicRiddles = DeserializedDictionary(My.Settings.Riddles)
         Call DapiSpeak("Recovery Successful!", 5000)
     End Sub
 

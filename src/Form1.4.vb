@@ -162,18 +162,19 @@ Partial Public Class Form1
             Try
                 ' Each line is written as name|score|answer|. The answer column was cleared just
                 ' above, so the third field is always empty.
-                Dim swScores As StreamWriter = File.CreateText("RiddleMeThis.rbu")
+                Using swScores As StreamWriter = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
 
-                Dim line As String = ""
-                Dim lastLine As String = ""
-                For i As Integer = 0 To ListView1.Items.Count - 1
-                    Dim item As ListViewItem = ListView1.Items(i)
-                    line = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
+                    Dim line As String = ""
+                    Dim lastLine As String = ""
+                    For i As Integer = 0 To ListView1.Items.Count - 1
+                        Dim item As ListViewItem = ListView1.Items(i)
+                        line = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
 
-                    lastLine = line
-                    swScores.WriteLine(lastLine)
-                Next
-                swScores.Close()
+                        lastLine = line
+                        swScores.WriteLine(lastLine)
+                    Next
+                    swScores.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

@@ -90,11 +90,11 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = tempview.FindItemWithText(templist(z).ToString)
+                    xlistviewitems = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
                     tempview.Items.RemoveAt(xlistviewitems.Index)
                     ' keep track of the iterations in the ordered score list
-                    If prevscore <> CInt(templist(z)) Then
+                    If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
@@ -181,11 +181,11 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = tempview.FindItemWithText(templist(z).ToString)
+                    xlistviewitems = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
                     tempview.Items.RemoveAt(xlistviewitems.Index)
                     ' keep track of the iterations in the ordered score list
-                    If prevscore <> CInt(templist(z)) Then
+                    If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
@@ -265,11 +265,11 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = tempview.FindItemWithText(templist(z).ToString)
+                    xlistviewitems = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
                     tempview.Items.RemoveAt(xlistviewitems.Index)
                     ' keep track of the iterations in the ordered score list
-                    If prevscore <> CInt(templist(z)) Then
+                    If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
@@ -352,11 +352,11 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = tempview.FindItemWithText(templist(z).ToString)
+                    xlistviewitems = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
                     tempview.Items.RemoveAt(xlistviewitems.Index)
                     ' keep track of the iterations in the ordered score list
-                    If prevscore <> CInt(templist(z)) Then
+                    If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
@@ -431,11 +431,11 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = tempview.FindItemWithText(templist(z).ToString)
+                    xlistviewitems = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
                     tempview.Items.RemoveAt(xlistviewitems.Index)
                     ' keep track of the iterations in the ordered score list
-                    If prevscore <> CInt(templist(z)) Then
+                    If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If

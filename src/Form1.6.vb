@@ -76,7 +76,7 @@ Partial Public Class Form1
 
                     ' The search runs against the cloned rows, not ListView1, so the displayed
                     ' list is never changed while the winners are worked out.
-                    _item = LeaderboardListView.FindItemWithText(_scores.Item(index).ToString)
+                    _item = FindItemWithScore(LeaderboardListView, _scores.Item(index))
                     ' Removing the found row makes the next search for an equal score return a
                     ' different player, so each tied player is picked once rather than the first
                     ' one repeatedly.
@@ -84,7 +84,7 @@ Partial Public Class Form1
 
                     ' The rank goes up only when the score changes, so tied players share a rank;
                     ' for scores 9, 9, 6, 4 the ranks are 1, 1, 2, 3.
-                    If prevScore <> CInt(_scores(index)) Then
+                    If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
                         winnersListView += 1
@@ -180,10 +180,10 @@ Partial Public Class Form1
                 For index As Integer = 0 To _scores.Count - 1
                     Dim _item As ListViewItem
 
-                    _item = LeaderboardListView.FindItemWithText(_scores.Item(index).ToString)
+                    _item = FindItemWithScore(LeaderboardListView, _scores.Item(index))
                     LeaderboardListView.Items.RemoveAt(_item.Index)
 
-                    If prevScore <> CInt(_scores(index)) Then
+                    If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
                         winnersListView += 1
@@ -271,10 +271,10 @@ Partial Public Class Form1
                 For index As Integer = 0 To _scores.Count - 1
                     Dim _item As ListViewItem
 
-                    _item = LeaderboardListView.FindItemWithText(_scores.Item(index).ToString)
+                    _item = FindItemWithScore(LeaderboardListView, _scores.Item(index))
                     LeaderboardListView.Items.RemoveAt(_item.Index)
 
-                    If prevScore <> CInt(_scores(index)) Then
+                    If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
                         winnersListView += 1
@@ -365,10 +365,10 @@ Partial Public Class Form1
                 For index As Integer = 0 To _scores.Count - 1
                     Dim _item As ListViewItem
 
-                    _item = LeaderboardListView.FindItemWithText(_scores.Item(index).ToString)
+                    _item = FindItemWithScore(LeaderboardListView, _scores.Item(index))
                     LeaderboardListView.Items.RemoveAt(_item.Index)
 
-                    If prevScore <> CInt(_scores(index)) Then
+                    If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
                         winnersListView += 1
@@ -450,10 +450,10 @@ Partial Public Class Form1
                 For index As Integer = 0 To _scores.Count - 1
                     Dim _item As ListViewItem
 
-                    _item = LeaderboardListView.FindItemWithText(_scores.Item(index).ToString)
+                    _item = FindItemWithScore(LeaderboardListView, _scores.Item(index))
                     LeaderboardListView.Items.RemoveAt(_item.Index)
 
-                    If prevScore <> CInt(_scores(index)) Then
+                    If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
                         winnersListView += 1
@@ -578,21 +578,23 @@ Partial Public Class Form1
         Next
         Try
             Dim RiddleMeThisFile As StreamWriter
-            ' CreateText replaces any existing file of this name. The relative name resolves
-            ' against the process's current directory, and every row is written again even when no
-            ' point was added.
-            RiddleMeThisFile = File.CreateText("RiddleMeThis.rbu")
-            Dim fileInputString As String = ""
-            Dim fileInput As String = ""
-            For i = 0 To ListView1.Items.Count - 1
-                Dim item As ListViewItem = ListView1.Items(i)
-                ' Each row is written as name|score|third column| with a trailing "|"; a row with
-                ' fewer than three columns throws and the Catch reports it.
-                fileInputString = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
-                fileInput = fileInputString
-                RiddleMeThisFile.WriteLine(fileInput)
-            Next
-            RiddleMeThisFile.Close()
+            ' CreateText replaces any existing file of this name. It is the backup in the program's
+            ' folder, which Recover and List Players read, and every row is written again even when
+            ' no point was added.
+            RiddleMeThisFile = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
+            Using RiddleMeThisFile
+                Dim fileInputString As String = ""
+                Dim fileInput As String = ""
+                For i = 0 To ListView1.Items.Count - 1
+                    Dim item As ListViewItem = ListView1.Items(i)
+                    ' Each row is written as name|score|third column| with a trailing "|"; a row with
+                    ' fewer than three columns throws and the Catch reports it.
+                    fileInputString = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
+                    fileInput = fileInputString
+                    RiddleMeThisFile.WriteLine(fileInput)
+                Next
+                RiddleMeThisFile.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

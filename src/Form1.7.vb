@@ -63,26 +63,27 @@ Partial Public Class Form1
             ' The whole file is rebuilt from ListView1 after any change, so the file always
             ' mirrors the list's current order and scores.
             Try
-                ' This is a relative path, so it resolves against the current directory. The
-                ' player-list announcers open Application.StartupPath\RiddleMeThis.rbu, so both
-                ' must point to the same folder for the spoken list to match the saved scores.
-                sw = File.CreateText("RiddleMeThis.rbu")
-                Dim str, stx As String
+                ' The player-list announcers open Application.StartupPath\RiddleMeThis.rbu, so the
+                ' scores are saved to that same file for the spoken list to match them.
+                sw = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
+                Using sw
+                    Dim str, stx As String
 
-                str = ""
-                stx = ""
+                    str = ""
+                    stx = ""
 
-                Dim item As ListViewItem
-                For i As Integer = 0 To ListView1.Items.Count - 1
-                    item = ListView1.Items(i)
-                    ' Each line is name|score|third column| with a trailing pipe, for example
-                    ' "Ann|3|x|". Every item needs at least three columns, otherwise SubItems(2)
-                    ' throws and the Catch shows the message.
-                    str = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
-                    stx = str
-                    sw.WriteLine(stx)
-                Next i
-                sw.Close()
+                    Dim item As ListViewItem
+                    For i As Integer = 0 To ListView1.Items.Count - 1
+                        item = ListView1.Items(i)
+                        ' Each line is name|score|third column| with a trailing pipe, for example
+                        ' "Ann|3|x|". Every item needs at least three columns, otherwise SubItems(2)
+                        ' throws and the Catch shows the message.
+                        str = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
+                        stx = str
+                        sw.WriteLine(stx)
+                    Next i
+                    sw.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
@@ -317,17 +318,16 @@ Partial Public Class Form1
 
 
                         For i As Integer = 0 To listOfScoreKeeper.Count - 1
-                            ' The item is looked up by the score's text. If nothing matches,
-                            ' thisitem is Nothing and the next line throws into the Catch.
-                            Dim thisitem As ListViewItem = scoreSorter.FindItemWithText(listOfScoreKeeper(i).ToString)
+                            ' The item is looked up by its score. If nothing matches, thisitem is
+                            ' Nothing and the next line throws into the Catch.
+                            Dim thisitem As ListViewItem = FindItemWithScore(scoreSorter, listOfScoreKeeper(i))
                             ' Removing each found item keeps a second player with the same score
                             ' from matching the same clone again.
                             scoreSorter.Items.RemoveAt(thisitem.Index)
 
-                            ' ii starts at 0, so a leading run of zero scores never opens a new
-                            ' level. If every player has 0, the counter stays 0 and nobody is
-                            ' listed.
-                            If ii <> CInt(listOfScoreKeeper(i)) Then
+                            ' The first score always opens level 1, even when it is 0; after
+                            ' that a new level opens only when the score changes.
+                            If i = 0 Or ii <> CInt(listOfScoreKeeper(i)) Then
                                 ii = CInt(listOfScoreKeeper(i))
                                 uniqueScoreCounter += 1
                             End If
@@ -412,10 +412,10 @@ Partial Public Class Form1
 
 
                         For i As Integer = 0 To listOfScoreKeeper.Count - 1
-                            Dim thisitem As ListViewItem = scoreSorter.FindItemWithText(listOfScoreKeeper(i).ToString)
+                            Dim thisitem As ListViewItem = FindItemWithScore(scoreSorter, listOfScoreKeeper(i))
                             scoreSorter.Items.RemoveAt(thisitem.Index)
 
-                            If ii <> CInt(listOfScoreKeeper(i)) Then
+                            If i = 0 Or ii <> CInt(listOfScoreKeeper(i)) Then
                                 ii = CInt(listOfScoreKeeper(i))
                                 uniqueScoreCounter += 1
                             End If
@@ -492,10 +492,10 @@ Partial Public Class Form1
 
 
                         For i As Integer = 0 To listOfScoreKeeper.Count - 1
-                            Dim thisitem As ListViewItem = scoreSorter.FindItemWithText(listOfScoreKeeper(i).ToString)
+                            Dim thisitem As ListViewItem = FindItemWithScore(scoreSorter, listOfScoreKeeper(i))
                             scoreSorter.Items.RemoveAt(thisitem.Index)
 
-                            If ii <> CInt(listOfScoreKeeper(i)) Then
+                            If i = 0 Or ii <> CInt(listOfScoreKeeper(i)) Then
                                 ii = CInt(listOfScoreKeeper(i))
                                 uniqueScoreCounter += 1
                             End If
@@ -576,10 +576,10 @@ Partial Public Class Form1
 
 
                         For i As Integer = 0 To listOfScoreKeeper.Count - 1
-                            Dim thisitem As ListViewItem = scoreSorter.FindItemWithText(listOfScoreKeeper(i).ToString)
+                            Dim thisitem As ListViewItem = FindItemWithScore(scoreSorter, listOfScoreKeeper(i))
                             scoreSorter.Items.RemoveAt(thisitem.Index)
 
-                            If ii <> CInt(listOfScoreKeeper(i)) Then
+                            If i = 0 Or ii <> CInt(listOfScoreKeeper(i)) Then
                                 ii = CInt(listOfScoreKeeper(i))
                                 uniqueScoreCounter += 1
                             End If
@@ -650,10 +650,10 @@ Partial Public Class Form1
 
 
                         For i As Integer = 0 To listOfScoreKeeper.Count - 1
-                            Dim thisitem As ListViewItem = scoreSorter.FindItemWithText(listOfScoreKeeper(i).ToString)
+                            Dim thisitem As ListViewItem = FindItemWithScore(scoreSorter, listOfScoreKeeper(i))
                             scoreSorter.Items.RemoveAt(thisitem.Index)
 
-                            If ii <> CInt(listOfScoreKeeper(i)) Then
+                            If i = 0 Or ii <> CInt(listOfScoreKeeper(i)) Then
                                 ii = CInt(listOfScoreKeeper(i))
                                 uniqueScoreCounter += 1
                             End If

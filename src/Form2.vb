@@ -1,9 +1,9 @@
 Public Class Form2
 
     ''' <summary>
-    ''' Only a mouse click closes the form; keyboard presses never raise MouseClick.
+    ''' A mouse click, Enter or Space on the button closes the form.
     ''' </summary>
-    Private Sub btnAboutOK_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAboutOK.MouseClick
+    Private Sub btnAboutOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAboutOK.Click
         Me.Close()
 
     End Sub

@@ -23,4 +23,15 @@ Module Module1
         Loop
     End Sub
 
+    ''' <summary>
+    ''' The first row of the view whose points column holds the score, or Nothing. Only that column
+    ''' is compared, so a name or an answer that starts with the same digits is never taken for it.
+    ''' </summary>
+    Public Function FindItemWithScore(ByVal view As ListView, ByVal score As Integer) As ListViewItem
+        For Each item As ListViewItem In view.Items
+            If CInt(item.SubItems(1).Text) = score Then Return item
+        Next
+        Return Nothing
+    End Function
+
 End Module

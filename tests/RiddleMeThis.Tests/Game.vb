@@ -10,9 +10,12 @@ Public NotInheritable Class Game
 
     Public ReadOnly Form As Form1
 
-    ''' <summary>Starts the program; a restart keeps the chat, the backup and the saved settings.</summary>
-    Public Sub New(Optional world As Boolean = True, Optional restart As Boolean = False)
-        Environment.CurrentDirectory = Application.StartupPath
+    ''' <summary>
+    ''' Starts the program, from the given current folder or else its own; a restart keeps the chat,
+    ''' the backup and the saved settings.
+    ''' </summary>
+    Public Sub New(Optional world As Boolean = True, Optional restart As Boolean = False, Optional folder As String = Nothing)
+        Environment.CurrentDirectory = If(folder, Application.StartupPath)
         If restart Then
             Riddle_Me_This.My.Settings.Reload()
         Else

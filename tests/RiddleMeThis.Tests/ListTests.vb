@@ -35,10 +35,11 @@ Public Class ListTests
         Using g As New Game()
             Game.Click(g.Form.btnStartGame)
             Assert.Equal({"No players in the list!"}, Game.Answer(DialogResult.OK, Sub() Game.Click(g.Form.btnListScores)))
-            g.Register("Ann", "Bob", "Cy")
-            g.Score(3, 5, 3)
+            ' A name that starts with a score's digits is not taken for that score.
+            g.Register("Ann", "5Bo", "Cy")
+            g.Score(0, 5, 0)
             Game.Click(g.Form.btnListScores)
-            Assert.Equal(Game.Host("Total Points... ", "Bob = 5", "Ann = 3  tie", "Cy = 3  tie", "** End of Points **"),
+            Assert.Equal(Game.Host("Total Points... ", "Ann = 5", "5Bo = 0  tie", "Cy = 0  tie", "** End of Points **"),
                          Game.ChatAfter("Registration received!"))
         End Using
     End Sub
@@ -46,8 +47,8 @@ Public Class ListTests
     <Fact>
     Public Sub ListTopWinnersReadsTheTopScoreLevels()
         Using g As New Game()
-            g.StartWith("Ann", "Bob", "Cy", "Dee", "Eve")
-            g.Score(9, 4, 4, 3, 1)
+            g.StartWith("Ann", "Bob", "Cy", "Dee", "4Eve")
+            g.Score(0, 9, 4, 4, 3)
             Game.Choose(g.Form.ListTopWinnersToolStripMenuItem)
             Assert.Equal(Game.Host("The Top 3 Winners are... ", "Ann = 9", "Bob = 4  tie", "Cy = 4  tie", "Dee = 3", "** End of List **"),
                          Game.ChatAfter("Registration received!"))
@@ -61,13 +62,13 @@ Public Class ListTests
     <Fact>
     Public Sub ListTopAndDPWinnersReadsBoth()
         Using g As New Game()
-            g.StartWith("Ann", "Bob")
-            g.Score(2, 1)
+            g.StartWith("Ann", "2Bob")
+            g.Score(0, 2)
             Riddle_Me_This.My.Settings.TopNumPlayers = 2
             Game.Click(g.Form.btnDPCaller)
             Dim winner = Game.Chat.Last().Substring(6)
             Game.Choose(g.Form.ListTopAndDPWinnersToolStripMenuItem)
-            Assert.Equal(Game.Host("The Top 2 Winners are... ", "Ann = 2", "Bob = 1", "** End of List **", "The DP Winners are... ", winner, "** End of List **"),
+            Assert.Equal(Game.Host("The Top 2 Winners are... ", "Ann = 2", "2Bob = 0", "** End of List **", "The DP Winners are... ", winner, "** End of List **"),
                          Game.ChatAfter("The DP Winner is... ").Skip(2))
         End Using
     End Sub
@@ -81,6 +82,19 @@ Public Class ListTests
             Assert.Equal(expected, Game.ChatAfter("Registration received!"))
             Game.Choose(g.Form.ListPlayersToolStripMenuItem1)
             Assert.Equal(expected, Game.LastLines(5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartedFromAnotherFolderTheBackupReadIsTheOneSaved()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "rmt-elsewhere")).FullName
+        Using g As New Game(folder:=folder)
+            g.StartWith("Dot", "Eli")
+            g.SelectRow(0)
+            Game.Answer(DialogResult.Yes, Sub() Game.Choose(g.Form.SubtractAPointToSelectedPlayerToolStripMenuItem))
+            Assert.Equal({"Dot|-1||", "Eli|0||"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "RiddleMeThis.rbu")))
+            Game.Choose(g.Form.ListPlayersToolStripMenuItem)
+            Assert.Equal(Game.Host("Players on the List... ", "Dot", "Eli", "** End of List **", "Number of Players is 2"), Game.LastLines(5))
         End Using
     End Sub
 

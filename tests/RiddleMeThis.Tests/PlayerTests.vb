@@ -105,8 +105,24 @@ Public Class PlayerTests
             Assert.StartsWith("Error reading file.", texts(0))
             Assert.Equal("Ann", g.Form.ListView1.Items(0).Text)
             Assert.DoesNotContain("Cy", g.Form.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            Assert.Equal("Host: Recovering Riddle Me This... ", Game.Chat.Last())
+            Assert.False(g.Form.btnNextRound.Enabled)
+            Assert.True(g.Form.RecoverToolStripMenuItem.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecoverBeforeTheFirstRiddleKeepsEveryRiddle()
+        Using g As New Game()
+            g.StartWith("Ann")
+            Game.Answer(DialogResult.Yes, Sub() Game.Choose(g.Form.ExitToolStripMenuItem))
+        End Using
+
+        Using g As New Game(restart:=True)
+            Game.Choose(g.Form.RecoverToolStripMenuItem)
             Assert.Equal("Host: Recovery Successful!", Game.Chat.Last())
-            Assert.True(g.Form.btnNextRound.Enabled)
+            Game.Click(g.Form.btnNextRound)
+            Assert.Equal("a map", g.Form.rtbAnswer.Text)
         End Using
     End Sub
 End Class

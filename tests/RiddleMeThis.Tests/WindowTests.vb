@@ -97,7 +97,7 @@ Public Class WindowTests
             Dim shown As New List(Of String)
             Dim closeAbout = Sub(f As Form)
                                  shown.Add(f.Text)
-                                 Game.Click(DirectCast(f, Form2).btnAboutOK)
+                                 DirectCast(f, Form2).btnAboutOK.PerformClick()
                              End Sub
             Game.WithModal(closeAbout, Sub() Game.Choose(g.Form.AboutRiddleMeThisToolStripMenuItem))
             Game.WithModal(closeAbout, Sub() Game.Choose(g.Form.AboutRiddleMeThisToolStripMenuItem1))
