@@ -249,8 +249,4 @@ Partial Public Class Form1
             If lblTime.Text = -1 Then lblTime.Text = AutoCountdown
         End If
     End Sub
-
-#Region "Controls"
-
-#End Region
 End Class

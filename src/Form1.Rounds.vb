@@ -156,8 +156,8 @@ Partial Public Class Form1
                 End If
                 ' Saved at every draw so Recover can restore the winners and keep them out of
                 ' later draws.
-                My.Settings.DPWinners = list 'added
-                My.Settings.Save() 'added
+                My.Settings.DPWinners = list
+                My.Settings.Save()
                 Call DapiSpeak("Drawing a Player at Random... ", 5000)
                 Call Delay(1)
                 Call DapiSpeak("The DP Winner is... ", 5000)
@@ -219,7 +219,7 @@ Partial Public Class Form1
     Private Sub DeletePlayerToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeletePlayerToolStripMenuItem.Click
         ' An enabled btnCheckSends means a round is running, and the player list must not change
         ' then.
-        If btnCheckSends.Enabled = True Then 'added
+        If btnCheckSends.Enabled = True Then
             Dim DRNmessage As String
             Dim DRNcaption As String
 
@@ -326,8 +326,8 @@ Partial Public Class Form1
         btnStartGame.Enabled = False
         RecoverToolStripMenuItem.Enabled = False
         TiebreakerToolStripMenuItem.Enabled = True
-        JackpotToolStripMenuItem.Enabled = True 'added
-        Form5.TextBoxTotalJackpotAmount.Text = My.Settings.JackpotTotal 'added
+        JackpotToolStripMenuItem.Enabled = True
+        Form5.TextBoxTotalJackpotAmount.Text = My.Settings.JackpotTotal
         btnDPCaller.Enabled = True
         btnDPWinners.Enabled = True
         btnGetRegisters.Enabled = True
@@ -426,7 +426,7 @@ Partial Public Class Form1
     ''' the current one.
     ''' </summary>
     Private Sub btnNextRound_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnNextRound.MouseClick
-        'added - send riddle
+        ' Tiebreaker: Send Riddle reads the loaded riddle, Load Riddle loads the next one.
         If btnNextRound.BackColor = Color.LightSkyBlue Then
             ' Send is checked before Load: Load sets the text to "Send Riddle", and with the
             ' checks swapped one click would load and send at once.
@@ -454,7 +454,7 @@ Partial Public Class Form1
             End If
             Exit Sub
         End If
-        'added - repeat riddle for tiebreaker riddle
+        ' Repeat the riddle of the running round.
         If btnNextRound.Text = "Repeat Riddle" Then
             ' Refused when 5 or fewer seconds remain, matching the pause limit in btnCheckSends.
             ' lblTime must hold a number or CDbl throws.
@@ -516,9 +516,9 @@ Partial Public Class Form1
                 btnAskForRegisters.Enabled = False
                 btnGetRegisters.Enabled = False
                 btnCheckSends.Enabled = False
-                btnDPCaller.Enabled = True 'added
-                btnDPWinners.Enabled = True 'added
-                btnListScores.Enabled = True 'added
+                btnDPCaller.Enabled = True
+                btnDPWinners.Enabled = True
+                btnListScores.Enabled = True
                 Call DapiSpeak("* Starting Round " & eachRound & " of " & numRounds & " *", 5000)
                 Call Delay(TalkDelay)
                 Call DapiSpeak("Riddle Me This:", 5000)
@@ -563,7 +563,7 @@ Partial Public Class Form1
                 End If
             End If
         End If
-        'added - next riddle for used in tiebreaker only
+        ' Start a round with the loaded riddle.
         If btnNextRound.Text = "Send Riddle" Then
             ' Unlike New Round, this path asks for no confirmation and does not check for players.
             eachRound = CDbl(lblRound.Text) + 1
@@ -580,9 +580,9 @@ Partial Public Class Form1
             btnAskForRegisters.Enabled = False
             btnGetRegisters.Enabled = False
             btnCheckSends.Enabled = False
-            btnDPCaller.Enabled = True 'added
-            btnDPWinners.Enabled = True 'added
-            btnListScores.Enabled = True 'added
+            btnDPCaller.Enabled = True
+            btnDPWinners.Enabled = True
+            btnListScores.Enabled = True
             Call DapiSpeak("* Starting Round " & eachRound & " of " & numRounds & " *", 5000)
             Call Delay(TalkDelay)
             Call DapiSpeak("Riddle Me This:", 5000)
@@ -620,7 +620,7 @@ Partial Public Class Form1
                 Timer1.Stop()
             End If
         End If
-        'added - load riddle for used in tiebreaker only
+        ' Load the next riddle.
         If btnNextRound.Text = "Load Riddle" Then
             ' Checked last, after the Send check, so loading here leaves sending to the next
             ' click.

@@ -5,15 +5,6 @@ Imports System.Collections.Generic
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "Declare the Delays"
-
-
-
-#End Region
-
-#Region "Declare External Dapi function"
-#End Region
-
     Private Sub ListTopWinnersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListTopWinnersToolStripMenuItem.Click
         ' The delays are read from My.Settings on every click, so a changed setting applies to the
         ' next reading without restarting.
@@ -21,7 +12,7 @@ Partial Public Class Form1
         ESPDelay = My.Settings.ESPDelay
         'declare these so you know it was actually saved.. might not need this each on is writteing to setting.
         TopNumPlayers = My.Settings.TopNumPlayers
-        'added to catch if user tries to list without players signed in
+        ' Catches a listing without players signed in.
         If ListView1.Items.Count = 0 Then
             Dim message, title As String
             Dim result As DialogResult
