@@ -13,7 +13,7 @@ Partial Public Class Form1
         If ListView1.Items.Count = 0 Then
             Const Message As String = "No players in the list!"
             Const Caption As String = "Players not found!"
-            Dim Result As DialogResult = MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         Else
 
@@ -106,7 +106,7 @@ Partial Public Class Form1
         If answercount > 0 Then
             Const Message As String = "There are still white answers to evaluate!"
             Const Caption As String = "Answers to Evaluate!"
-            Dim Result As DialogResult = MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             Dim s As String = "The Correct Answer for Round " & CStr(My.Settings.currentRound) & " is..."
             DapiSpeak(s, 5000)

@@ -11,11 +11,10 @@ Partial Public Class Form1
             Dim NotOverMessage As String = "No player's score can be altered until round is over!"
             Dim NotOverCaption As String = "Round Not Over!"
             Dim NotOverButtons As MessageBoxButtons = MessageBoxButtons.OK
-            Dim NotOverResult As DialogResult
 
 
             ' Displays the MessageBox.
-            NotOverResult = MessageBox.Show(NotOverMessage, NotOverCaption, NotOverButtons, MessageBoxIcon.Exclamation)
+            MessageBox.Show(NotOverMessage, NotOverCaption, NotOverButtons, MessageBoxIcon.Exclamation)
         Else 'if round is over then go to here
             ' There is no Exit Sub after this message. With nothing selected, the loop below runs
             ' zero times, and the score file is still rewritten from the current list.
@@ -23,11 +22,10 @@ Partial Public Class Form1
                 Dim NoneSelectedMessage As String = "No player is selected to subtract a point!"
                 Dim NoneSelectedCaption As String = "No Selected Player!"
                 Dim NoneSelectedButtons As MessageBoxButtons = MessageBoxButtons.OK
-                Dim NoneSelectedResult As DialogResult
 
 
                 ' Displays the MessageBox.
-                NoneSelectedResult = MessageBox.Show(NoneSelectedMessage, NoneSelectedCaption, NoneSelectedButtons, MessageBoxIcon.Exclamation)
+                MessageBox.Show(NoneSelectedMessage, NoneSelectedCaption, NoneSelectedButtons, MessageBoxIcon.Exclamation)
             End If
 
 
@@ -103,11 +101,10 @@ Partial Public Class Form1
             Dim PlyCntMessage As String = "No players in the list!"
             Dim PlyCntCaption As String = "Players not found!"
             Dim PlyCntButtons As MessageBoxButtons = MessageBoxButtons.OK
-            Dim PlyCntd2Result As DialogResult
 
 
             ' Displays the MessageBox.
-            PlyCntd2Result = MessageBox.Show(PlyCntMessage, PlyCntCaption, PlyCntButtons, MessageBoxIcon.Exclamation)
+            MessageBox.Show(PlyCntMessage, PlyCntCaption, PlyCntButtons, MessageBoxIcon.Exclamation)
         Else
 
             Dim StartMsg As String = "Players on the List... " 'announces the start of the list
@@ -180,11 +177,10 @@ Partial Public Class Form1
             Dim PlyCntMessage As String = "No players in the list!"
             Dim PlyCntCaption As String = "Players not found!"
             Dim PlyCntButtons As MessageBoxButtons = MessageBoxButtons.OK
-            Dim PlyCntd2Result As DialogResult
 
 
             ' Displays the MessageBox.
-            PlyCntd2Result = MessageBox.Show(PlyCntMessage, PlyCntCaption, PlyCntButtons, MessageBoxIcon.Exclamation)
+            MessageBox.Show(PlyCntMessage, PlyCntCaption, PlyCntButtons, MessageBoxIcon.Exclamation)
         Else
             Dim StartMsg As String = "Players on the List... "
 
@@ -264,11 +260,10 @@ Partial Public Class Form1
                 Dim PlayerCountMessage As String = "No players in the list!"
                 Dim PlayerCountCaption As String = "Players not found!"
                 Dim PlayerCountButtons As MessageBoxButtons = MessageBoxButtons.OK
-                Dim PlayerCountResult As DialogResult
 
 
                 ' Displays the MessageBox.
-                PlayerCountResult = MessageBox.Show(PlayerCountMessage, PlayerCountCaption, PlayerCountButtons, MessageBoxIcon.Exclamation)
+                MessageBox.Show(PlayerCountMessage, PlayerCountCaption, PlayerCountButtons, MessageBoxIcon.Exclamation)
             Else
 
                 ' Only values 1 to 5 are handled. Any other TopNumPlayers value speaks nothing
@@ -687,11 +682,10 @@ Partial Public Class Form1
             Dim AllRoundsMessage As String = "All rounds have not been played!"
             Dim AllRoundsCaption As String = "Rounds Not Played!"
             Dim AllRoundsButtons As MessageBoxButtons = MessageBoxButtons.OK
-            Dim AllRounsResult As DialogResult
 
 
             ' Displays the MessageBox.
-            AllRounsResult = MessageBox.Show(AllRoundsMessage, AllRoundsCaption, AllRoundsButtons, MessageBoxIcon.Exclamation)
+            MessageBox.Show(AllRoundsMessage, AllRoundsCaption, AllRoundsButtons, MessageBoxIcon.Exclamation)
         End If
 
     End Sub

@@ -120,7 +120,7 @@ Partial Public Class Form1
             DPCMessage = "No players in the list to call!"
             DPCCaption = "Players not found!"
 
-            Dim DPCResult As DialogResult = MessageBox.Show(DPCMessage, DPCCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(DPCMessage, DPCCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Else
             Dim intItem As Integer
@@ -198,7 +198,7 @@ Partial Public Class Form1
             DPWmessage = "No players have been called!"
             DPWcaption = "Players not found!"
 
-            Dim DPWresult As DialogResult = MessageBox.Show(DPWmessage, DPWcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(DPWmessage, DPWcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Else
             Call DapiSpeak("The DP Winners are... ", 5000)
@@ -225,7 +225,7 @@ Partial Public Class Form1
 
             DRNmessage = "No player can be deleted until round is over!"
             DRNcaption = "Round Not Over!"
-            Dim DRNresult As DialogResult = MessageBox.Show(DRNmessage, DRNcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(DRNmessage, DRNcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Else
             ' With nothing selected the warning shows, but the backup below is still rewritten
@@ -237,7 +237,7 @@ Partial Public Class Form1
 
                 DPmessage = "No player is selected to delete!"
                 DPcaption = "No Selected Player!"
-                Dim DPresult As DialogResult = MessageBox.Show(DPmessage, DPcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(DPmessage, DPcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         End If
 
@@ -398,7 +398,7 @@ Partial Public Class Form1
 
             NRmessage = "All riddles have been used!"
             NRcaption = "All riddles used!"
-            Dim NRresult As DialogResult = MessageBox.Show(NRmessage, NRcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(NRmessage, NRcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         ' Takes the first key in enumeration order, which need not be the lowest number.
@@ -493,7 +493,7 @@ Partial Public Class Form1
                 npmessage = "No players in the list!"
                 npcaption = "Players not found!"
 
-                Dim npresult As DialogResult = MessageBox.Show(npmessage, npcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(npmessage, npcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Else
                 'All OK - Time to get this show on the road
@@ -651,7 +651,7 @@ Partial Public Class Form1
                 Dim apcaption As String
                 apmessage = "Auto Countdown must be enabled to pause and resume!"
                 apcaption = "Auto Countdown Not Enabled!"
-                Dim apresult As DialogResult = MessageBox.Show(apmessage, apcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(apmessage, apcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         Else
             Call DapiSpeak("* Pause Not Allowed During Last 5 Seconds *", 5000)

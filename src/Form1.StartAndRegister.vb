@@ -16,7 +16,7 @@ Partial Public Class Form1
 
             strMessage = "World Client is not running!"
             strTitle = "World Client not found!"
-            Dim oResult As DialogResult = MessageBox.Show(strMessage, strTitle, _
+            MessageBox.Show(strMessage, strTitle, _
                                   MessageBoxButtons.OK, MessageBoxIcon.Warning)
             ' This flag makes FormClosing return early, so there is no exit prompt and no save of
             ' the window position while the world client is missing.
@@ -411,7 +411,7 @@ Partial Public Class Form1
         If ListView1.Items.Count = 0 Then
             strMessage = "No players in the list!"
             strTitle = "Players not found!"
-            Dim oResult As DialogResult = MessageBox.Show(strMessage, strTitle, _
+            MessageBox.Show(strMessage, strTitle, _
                                   MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

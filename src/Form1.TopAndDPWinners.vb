@@ -21,8 +21,7 @@ Partial Public Class Form1
             title = "Players not found!"
             Dim style As MessageBoxButtons
             style = MessageBoxButtons.OK
-            Dim MsgWidth As DialogResult
-            MsgWidth = MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
+            MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
@@ -502,8 +501,7 @@ Partial Public Class Form1
             title = "Players not found!"
             Dim style As MessageBoxButtons
             style = MessageBoxButtons.OK
-            Dim MsgWidth As DialogResult
-            MsgWidth = MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
+            MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
         Else
             Dim readText As String
             readText = "The DP Winners are... "
@@ -533,12 +531,11 @@ Partial Public Class Form1
         If (btnCheckSends.Enabled = True) Then
             Dim style As MessageBoxButtons
             style = MessageBoxButtons.OK
-            Dim MsgWidth As DialogResult
             Dim msg As String
             msg = "No player's score can be altered until round is over!"
             Dim title As String
             title = "Round Not Over!"
-            MsgWidth = MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
+            MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
@@ -547,12 +544,11 @@ Partial Public Class Form1
         If ListView1.SelectedItems.Count < 1 Then
             Dim style As MessageBoxButtons
             style = MessageBoxButtons.OK
-            Dim MsgWidth As DialogResult
             Dim msg As String
             msg = "No player is selected to add a point!"
             Dim title As String
             title = "No Selected Player!"
-            MsgWidth = MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
+            MessageBox.Show(msg, title, style, MessageBoxIcon.Warning)
         End If
 
         ' Each selected player gets their own confirmation, so a multiple selection gives several
@@ -561,12 +557,12 @@ Partial Public Class Form1
             Dim style As MessageBoxButtons
             Dim msg, title As String
             style = MessageBoxButtons.YesNo
-            Dim MsgWidth As DialogResult
+            Dim result As DialogResult
             msg = "Are you sure you want to add a point to " & item.Text & "?"
             title = "Add a Point?"
-            MsgWidth = MessageBox.Show(msg, title, style, MessageBoxIcon.Question)
+            result = MessageBox.Show(msg, title, style, MessageBoxIcon.Question)
 
-            If (MsgWidth = DialogResult.Yes) Then
+            If (result = DialogResult.Yes) Then
                 Dim currentScore As Integer
                 ' The column text becomes an Integer by implicit conversion and is written back as
                 ' text the same way; text that is not a number throws here, outside the Try below.

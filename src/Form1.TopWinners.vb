@@ -15,12 +15,11 @@ Partial Public Class Form1
         ' Catches a listing without players signed in.
         If ListView1.Items.Count = 0 Then
             Dim message, title As String
-            Dim result As DialogResult
             ' Initialize variables.
             message = "No players in the list!"
             title = "Players not found!"
             ' Display message.
-            result = System.Windows.Forms.MessageBox.Show(message, title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            System.Windows.Forms.MessageBox.Show(message, title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 

@@ -5,7 +5,7 @@ Public Class Form5
         If Not Integer.TryParse(TextBoxTotalJackpotAmount.Text, intAmount) Then
             Dim JPmessage As String = "The jackpot amount must be a whole number!"
             Dim JPcaption As String = "Invalid Amount!"
-            Dim JPresult As DialogResult = MessageBox.Show(JPmessage, JPcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(JPmessage, JPcaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         My.Settings.JackpotTotal = intAmount
