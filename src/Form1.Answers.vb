@@ -164,16 +164,13 @@ Partial Public Class Form1
                 ' above, so the third field is always empty.
                 Using swScores As StreamWriter = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
 
-                    Dim line As String = ""
-                    Dim lastLine As String = ""
+                    Dim line As String
                     For i As Integer = 0 To ListView1.Items.Count - 1
                         Dim item As ListViewItem = ListView1.Items(i)
                         line = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
 
-                        lastLine = line
-                        swScores.WriteLine(lastLine)
+                        swScores.WriteLine(line)
                     Next
-                    swScores.Close()
                 End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message)

@@ -65,10 +65,7 @@ Partial Public Class Form1
                 ' scores are saved to that same file for the spoken list to match them.
                 sw = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
                 Using sw
-                    Dim str, stx As String
-
-                    str = ""
-                    stx = ""
+                    Dim str As String
 
                     Dim item As ListViewItem
                     For i As Integer = 0 To ListView1.Items.Count - 1
@@ -77,10 +74,8 @@ Partial Public Class Form1
                         ' "Ann|3|x|". Every item needs at least three columns, otherwise SubItems(2)
                         ' throws and the Catch shows the message.
                         str = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
-                        stx = str
-                        sw.WriteLine(stx)
+                        sw.WriteLine(str)
                     Next i
-                    sw.Close()
                 End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
@@ -114,8 +109,6 @@ Partial Public Class Form1
 
             Dim iReader As StreamReader
             Dim oneline As String
-
-            Dim oneLine2 As String
             Dim iPlayer As String()
             Dim iPlyr As String
 
@@ -124,22 +117,17 @@ Partial Public Class Form1
 
                 iReader = New StreamReader(Application.StartupPath & "\RiddleMeThis.rbu")
 
-                oneline = ""
-
-                oneLine2 = ""
-
                 ' Peek returns -1 at end of stream, so an empty file announces no names but still
                 ' reaches the end-of-list lines.
                 While iReader.Peek <> -1
                     oneline = iReader.ReadLine
-                    oneLine2 = oneline
 
                     ' Chr(124) is the pipe used as the field separator when the file is written.
                     ' Field 0 is the player name.
-                    iPlayer = oneLine2.Split(Chr(124))
+                    iPlayer = oneline.Split(Chr(124))
                     ' A blank line splits into a single empty field, so an empty string is sent to
                     ' speech for it.
-                    iPlyr = iPlayer(0).ToString
+                    iPlyr = iPlayer(0)
 
                     DapiSpeak(iPlyr, 5000)
                     Delay(TalkDelay)
@@ -191,8 +179,6 @@ Partial Public Class Form1
 
             Dim iReader As StreamReader
             Dim oneline As String
-
-            Dim oneLine2 As String
             Dim iPlayer As String()
             Dim iPlyr As String
 
@@ -201,16 +187,11 @@ Partial Public Class Form1
 
                 iReader = New StreamReader(Application.StartupPath & "\RiddleMeThis.rbu")
 
-                oneline = ""
-
-                oneLine2 = ""
-
                 While iReader.Peek <> -1
                     oneline = iReader.ReadLine
-                    oneLine2 = oneline
 
-                    iPlayer = oneLine2.Split(Chr(124))
-                    iPlyr = iPlayer(0).ToString
+                    iPlayer = oneline.Split(Chr(124))
+                    iPlyr = iPlayer(0)
 
                     DapiSpeak(iPlyr, 5000)
                     Delay(TalkDelay)

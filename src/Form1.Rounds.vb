@@ -262,21 +262,16 @@ Partial Public Class Form1
             ' The backup is rewritten in full after deleting, so Recover does not bring deleted
             ' players back.
             Using w As StreamWriter = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
-                Dim line, lineR As String
-                line = ""
-                lineR = ""
+                Dim line As String
 
                 For j As Integer = 0 To ListView1.Items.Count - 1
                     Dim lliitem As ListViewItem = ListView1.Items(j)
                     ' Each record is name|col1|col2| with a trailing "|". Recover reads only the first
                     ' three fields, so "abc|5|2|" gives "abc", "5" and "2".
                     line = lliitem.Text & "|" & lliitem.SubItems(1).Text & "|" & lliitem.SubItems(2).Text & "|"
-                    lineR = line
-                    w.WriteLine(lineR)
+                    w.WriteLine(line)
 
                 Next
-                'Close StreamWriter
-                w.Close()
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -297,25 +292,22 @@ Partial Public Class Form1
         Try
             Dim f As StreamReader = New StreamReader(Application.StartupPath & "\RiddleMeThis.rbu")
 
-            Dim line As String = ""
-
-            Dim lineR As String = ""
+            Dim line As String
 
             Dim d() As String
 
             While f.Peek <> -1
                 line = f.ReadLine()
-                lineR = line
                 Dim somelvi As ListViewItem = New ListViewItem
 
                 ' A line with fewer than two "|" has no d(1) or d(2) and throws. Earlier lines
                 ' stay loaded, later ones are skipped, and the recovery stops there.
-                d = lineR.Split("|")
-                somelvi.Text = d(0).ToString
+                d = line.Split("|")
+                somelvi.Text = d(0)
 
                 ListView1.Items.Add(somelvi)
-                somelvi.SubItems.Add(d(1).ToString)
-                somelvi.SubItems.Add(d(2).ToString)
+                somelvi.SubItems.Add(d(1))
+                somelvi.SubItems.Add(d(2))
 
             End While
             f.Close()

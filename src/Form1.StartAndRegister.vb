@@ -144,8 +144,6 @@ Partial Public Class Form1
                     bFoundRiddle = False
                 End If
 
-                'We@re done
-                MyReader.Close()
             End Using
 
         End If
@@ -286,7 +284,6 @@ Partial Public Class Form1
         Dim intLoopCount As Integer
         Dim itmNewItem As ListViewItem
         Dim strUData As String
-        Dim strUInfo As String
         Dim swWriter As StreamWriter
         Dim itmCurrentItem As ListViewItem
 
@@ -375,8 +372,6 @@ Partial Public Class Form1
             Using swWriter
 
                 'Save the players
-                strUData = ""
-                strUInfo = ""
                 For intLoopCount = 0 To ListView1.Items.Count - 1
                     itmCurrentItem = ListView1.Items(intLoopCount)
                     ' Each line of the file is name|points|third column|, always ending with a pipe.
@@ -385,12 +380,8 @@ Partial Public Class Form1
                     strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
                                      itmCurrentItem.SubItems.Item(1).Text & "|" & _
                                      itmCurrentItem.SubItems.Item(2).Text & "|"
-                    strUInfo = strUData
-                    swWriter.WriteLine(strUInfo)
+                    swWriter.WriteLine(strUData)
                 Next
-
-                'Close the file after being done "torturing it"
-                swWriter.Close()
             End Using
         Catch oError As Exception
             MessageBox.Show(oError.Message)
@@ -567,7 +558,6 @@ Partial Public Class Form1
         Dim intLoop As Integer
         Dim itmCurrentItem As ListViewItem
         Dim strUData As String
-        Dim strUInfo As String
 
         Try
             ' The file is rewritten in the new sort order, so the saved order follows the last
@@ -576,19 +566,13 @@ Partial Public Class Form1
             Using swWriter
 
                 'Save the players
-                strUData = ""
-                strUInfo = ""
                 For intLoop = 0 To ListView1.Items.Count - 1
                     itmCurrentItem = ListView1.Items(intLoop)
                     strUData = itmCurrentItem.SubItems.Item(0).Text & "|" & _
                                      itmCurrentItem.SubItems.Item(1).Text & "|" & _
                                      itmCurrentItem.SubItems.Item(2).Text & "|"
-                    strUInfo = strUData
-                    swWriter.WriteLine(strUInfo)
+                    swWriter.WriteLine(strUData)
                 Next
-
-                'Close the file after being done "torturing it"
-                swWriter.Close()
             End Using
         Catch oError As Exception
             MessageBox.Show(oError.Message)

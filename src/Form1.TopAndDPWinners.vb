@@ -509,11 +509,9 @@ Partial Public Class Form1
             Module1.Delay(TalkDelay)
             ' Names are read in the order they were added to list, with no sorting.
             For Each s As String In list
-                Dim strw As String = s
-
                 Dim strAry() As String
 
-                strAry = strw.Split("|")
+                strAry = s.Split("|")
 
                 DapiSpeak(strAry(0), 5000)
                 Module1.Delay(TalkDelay)
@@ -579,17 +577,14 @@ Partial Public Class Form1
             ' no point was added.
             RiddleMeThisFile = File.CreateText(Application.StartupPath & "\RiddleMeThis.rbu")
             Using RiddleMeThisFile
-                Dim fileInputString As String = ""
-                Dim fileInput As String = ""
+                Dim fileInputString As String
                 For i = 0 To ListView1.Items.Count - 1
                     Dim item As ListViewItem = ListView1.Items(i)
                     ' Each row is written as name|score|third column| with a trailing "|"; a row with
                     ' fewer than three columns throws and the Catch reports it.
                     fileInputString = item.SubItems(0).Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
-                    fileInput = fileInputString
-                    RiddleMeThisFile.WriteLine(fileInput)
+                    RiddleMeThisFile.WriteLine(fileInputString)
                 Next
-                RiddleMeThisFile.Close()
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
