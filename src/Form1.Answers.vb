@@ -108,17 +108,11 @@ Partial Public Class Form1
             Const Caption As String = "Answers to Evaluate!"
             MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            Dim s As String = "The Correct Answer for Round " & CStr(My.Settings.currentRound) & " is..."
-            DapiSpeak(s, 5000)
+            DapiSpeak("The Correct Answer for Round " & My.Settings.currentRound & " is...", 5000)
             Delay(TalkDelay)
-            With rtbAnswer
-                s = .Text
-                DapiSpeak(s, 5000)
-                .Text = s
-            End With
+            DapiSpeak(rtbAnswer.Text, 5000)
             Delay(TalkDelay)
-            s = "The Following Players Answered Correctly..."
-            DapiSpeak(s, 5000)
+            DapiSpeak("The Following Players Answered Correctly...", 5000)
             Delay(TalkDelay)
 
             Dim scoreCount As Integer = 0
@@ -128,22 +122,16 @@ Partial Public Class Form1
                     ' The score column must hold text that CInt can convert.
                     item.SubItems(1).Text = CInt(item.SubItems(1).Text) + 1
                     scoreCount += 1
-                    With item.SubItems(0)
-                        s = .Text
-                        DapiSpeak(s, 5000)
-                        .Text = s
-                    End With
+                    DapiSpeak(item.SubItems(0).Text, 5000)
                     Delay(TalkDelay)
                 End If
             Next
             If scoreCount = 0 Then
-                s = "* No Player got the Answer this Round *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* No Player got the Answer this Round *", 5000)
             End If
 
 
-            s = "* End of List *"
-            DapiSpeak(s, 5000)
+            DapiSpeak("* End of List *", 5000)
 
             btnAskForRegisters.Enabled = True
             btnGetRegisters.Enabled = True
@@ -196,37 +184,29 @@ Partial Public Class Form1
             ' 30 and 15 and checks replies, then counts down from 5 and stops.
             lblTime.Text -= 1
             If lblTime.Text = 30 Then
-                Dim s As String = "* Auto Countdown 30 Seconds *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* Auto Countdown 30 Seconds *", 5000)
                 Delay(TalkDelay)
                 CheckSends()
             End If
             If lblTime.Text = 15 Then
-                Dim s As String = "* Auto Countdown 15 Seconds *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* Auto Countdown 15 Seconds *", 5000)
                 Delay(TalkDelay)
                 CheckSends()
             End If
             If lblTime.Text = 5 Then
-                Dim s As String = "* Auto Countdown 5... *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* Auto Countdown 5... *", 5000)
                 Delay(1)
-                s = "* 4 *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* 4 *", 5000)
                 Delay(1)
-                s = "* 3 *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* 3 *", 5000)
                 Delay(1)
-                s = "* 2 *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* 2 *", 5000)
                 Delay(1)
-                s = "* 1 *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* 1 *", 5000)
                 Delay(1)
                 Timer1.Stop()
                 lblTime.Text = 0
-                s = "* Times Up! *"
-                DapiSpeak(s, 5000)
+                DapiSpeak("* Times Up! *", 5000)
                 Delay(0.5)
                 CheckSends()
                 For Each item As ListViewItem In ListView1.Items
