@@ -183,12 +183,10 @@ Partial Public Class Form1
         Dim strMessage As String
         Dim strLines() As String
         Dim strHost As String
-        Dim bResult As Boolean
         Dim intLoop As Integer
-        Dim strExisting As Object
+        Dim strExisting As String
         Dim strResCheck As String
         Dim intIndexLine As Integer
-        Dim strHostNoBroadcast As String
 
         TalkDelay = My.Settings.TalkDelay
         ESPDelay = My.Settings.ESPDelay
@@ -215,8 +213,8 @@ Partial Public Class Form1
         Call DapiSpeak(strMessage, 5000)
         Call Delay(TalkDelay)
 
-        strExisting = New String(Chr(0), 32678)
-        RichTextBox1.Text = DapiGetText(CStr(strExisting), Len(strExisting), 5000)
+        strExisting = New String(ControlChars.NullChar, 32678)
+        RichTextBox1.Text = DapiGetText(strExisting, Len(strExisting), 5000)
         For intLoop = RichTextBox1.Lines.Length - 1 To 0 Step -1
             strResCheck = RichTextBox1.Lines(intLoop)
             ' This must match the banner spoken above. The name of whoever posted the banner
@@ -226,29 +224,22 @@ Partial Public Class Form1
 
                 ' The host name is everything before the first ":" on the banner line.
                 strLines = strResCheck.Split(":")
-                strHostNoBroadcast = strLines(0).Substring(0)
-                bResult = False
-
-                strHost = strHostNoBroadcast
+                strHost = strLines(0)
                 My.Settings.RiddleMeThisHost = strHost
                 My.Settings.Save()
                 strMessage = "Your Host is " & strHost
                 Call DapiSpeak(strMessage, 5000)
                 Call Delay(TalkDelay)
 
-                ' strHost was copied from strHostNoBroadcast just above, so this test always
-                ' passes. Only the newest banner line is used.
-                If strHostNoBroadcast = strHost Then
-                    bResult = True
-                    Exit For
-                End If
+                ' Only the newest banner line is used.
+                Exit For
 
             End If
         Next intLoop
         ' Starting a game clears the stored Riddles setting.
         My.Settings.Riddles = ""
 
-        strMessage = "Please ESP me a " & Chr(34) & My.Settings.RegisterCharacters & Chr(34) & " to Register"
+        strMessage = "Please ESP me a " & ControlChars.Quote & My.Settings.RegisterCharacters & ControlChars.Quote & " to Register"
         Call DapiSpeak(strMessage, 5000)
     End Sub
 
@@ -263,24 +254,22 @@ Partial Public Class Form1
         Call DapiSpeak(strMessage, 5000)
         Call Delay(TalkDelay)
 
-        strMessage = "Please ESP me a " & Chr(34) & My.Settings.RegisterCharacters & Chr(34) & " to Register"
+        strMessage = "Please ESP me a " & ControlChars.Quote & My.Settings.RegisterCharacters & ControlChars.Quote & " to Register"
         Call DapiSpeak(strMessage, 5000)
         btnGetRegisters.Select()
     End Sub
 
     Private Sub btnGetRegisters_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnGetRegisters.MouseClick
         Dim intLoop As Integer
-        Dim strExisting As Object
+        Dim strExisting As String
         Dim intIndex As Integer
         Dim strResCheck As String
         Dim intIndexLine As Integer
         Dim intIndexReboot As Integer
         Dim intIndexRiddleReboot As Integer
-        Dim intIndexESP As Integer
-        Dim strResponseAnsi As String
+        Dim strPlayer As String
         Dim arrResponse() As String
         Dim bIsPlayerFound As Boolean
-        Dim strName As String
         Dim intLoopCount As Integer
         Dim itmNewItem As ListViewItem
         Dim strUData As String
@@ -296,8 +285,8 @@ Partial Public Class Form1
 
         'Get existing data written on screen, remove empty lines and see if we can find Glitches 
         'or other valid ESPs
-        strExisting = New String(Chr(0), 32678)
-        RichTextBox1.Text = DapiGetText(CStr(strExisting), Len(strExisting), 5000)
+        strExisting = New String(ControlChars.NullChar, 32678)
+        RichTextBox1.Text = DapiGetText(strExisting, Len(strExisting), 5000)
         ' Lines are walked from last to first and the scan stops at the first reset marker it
         ' meets. Only lines after the last marker can register a player.
         For intLoop = RichTextBox1.Lines.Length - 1 To 0 Step -1
@@ -322,25 +311,23 @@ Partial Public Class Form1
             End If
             If intIndex <> -1 Then
                 ' Our own outgoing ESPs also contain the register text, so they are skipped.
-                intIndexESP = strResCheck.StartsWith("ESP to")
-                If intIndexESP = True Then
+                If strResCheck.StartsWith("ESP to") Then
                     Continue For
                 End If
-                intIndexESP = strResCheck.StartsWith("ESP from")
-                If intIndexESP = True Then
+                If strResCheck.StartsWith("ESP from") Then
                     'The ESP is from
                     arrResponse = strResCheck.Split(":")
                     ' The name is the text before the first ":" with the 9 characters of "ESP from
                     ' " removed, so "ESP from Billy: reg" gives "Billy". A name that itself
                     ' contains ":" is cut short.
-                    strResponseAnsi = arrResponse(0).Substring(9)
+                    strPlayer = arrResponse(0).Substring(9)
 
                     'First check if the player is already registered
                     bIsPlayerFound = False
                     For intLoopCount = 0 To ListView1.Items.Count - 1
                         ' The duplicate check is exact and case-sensitive. A player who ESPs
                         ' several times is added and answered once.
-                        If ListView1.Items(intLoopCount).Text = strResponseAnsi Then
+                        If ListView1.Items(intLoopCount).Text = strPlayer Then
                             bIsPlayerFound = True
                             Exit For
                         End If
@@ -350,15 +337,14 @@ Partial Public Class Form1
                     If bIsPlayerFound = False Then
                         ' Each new player gets four columns: name, points "0", an empty third
                         ' column and "0".
-                        itmNewItem = New ListViewItem(strResponseAnsi)
+                        itmNewItem = New ListViewItem(strPlayer)
                         itmNewItem.SubItems.Add("0")
                         itmNewItem.SubItems.Add("")
                         itmNewItem.SubItems.Add("0")
                         ListView1.Items.Add(itmNewItem)
 
                         'Key in his name with a fart
-                        strName = ("Registration received!")
-                        Call DapiESP(strResponseAnsi, strName, 5000)
+                        Call DapiESP(strPlayer, "Registration received!", 5000)
                         Call Delay(ESPDelay)
                     End If
                 End If
@@ -416,7 +402,7 @@ Partial Public Class Form1
             Dim alPointSort As New ArrayList
             Dim lvTmp As New ListView
             Dim dCounter As New Dictionary(Of Integer, Integer)
-            Dim intCount, intTie, intSoftCount, intLastPoints As Integer
+            Dim intCount, intTie, intSortCount, intLastPoints As Integer
 
             For Each itmPoint As ListViewItem In ListView1.Items
                 'Add points into arraylist
@@ -451,21 +437,21 @@ Partial Public Class Form1
             Dim arrAll As New List(Of String)
 
             'Get the players in the sorted order
-            For intSoftCount = 0 To alPointSort.Count - 1
+            For intSortCount = 0 To alPointSort.Count - 1
 
                 'find the player in listview with points
-                Dim itmString As ListViewItem
-                itmString = FindItemWithScore(lvTmp, alPointSort(intSoftCount))
+                Dim itmPlayer As ListViewItem
+                itmPlayer = FindItemWithScore(lvTmp, alPointSort(intSortCount))
 
-                lvTmp.Items.RemoveAt(itmString.Index)
+                lvTmp.Items.RemoveAt(itmPlayer.Index)
 
-                If intLastPoints <> CInt(alPointSort(intSoftCount)) Then
-                    intLastPoints = alPointSort(intSoftCount)
+                If intLastPoints <> CInt(alPointSort(intSortCount)) Then
+                    intLastPoints = alPointSort(intSortCount)
                     intTie = intTie + 1
                 End If
 
                 'Save the place, player name and points
-                arrAll.Add(itmString.SubItems(0).Text & " = " & itmString.SubItems(1).Text)
+                arrAll.Add(itmPlayer.SubItems(0).Text & " = " & itmPlayer.SubItems(1).Text)
             Next
             Dim intThisCount As Integer
 
