@@ -107,8 +107,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Draws one random player who has not yet won. Winners kept in list are left out of names, and
-    ''' the drawn name is removed from names so it is not drawn again.
+    ''' Draws one random player who has not yet won. Winners kept in dpWinners are left out of
+    ''' names, and the drawn name is removed from names so it is not drawn again.
     ''' </summary>
     Private Sub btnDPCaller_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnDPCaller.MouseClick
         TalkDelay = My.Settings.TalkDelay
@@ -126,37 +126,37 @@ Partial Public Class Form1
             Dim intItem As Integer
 
             Dim li As ListViewItem
-            ' Names carry a trailing "|" in both names and list, so every lookup must add the same
-            ' suffix or nothing matches.
+            ' Names carry a trailing "|" in both names and dpWinners, so every lookup must add the
+            ' same suffix or nothing matches.
             ' names is rebuilt on every draw, so each player not yet drawn is in it once.
             names.Clear()
             For Each li In ListView1.Items
                 Dim aname As String = li.SubItems(0).Text
-                Dim AddName As Boolean = list.Contains(aname + "|")
-                If AddName = False Then
+                Dim AlreadyWon As Boolean = dpWinners.Contains(aname + "|")
+                If AlreadyWon = False Then
                     names.Add(aname + "|")
                 End If
             Next
             If names.Count > 0 Then
                 ' The upper bound is exclusive: with 3 names the index is 0, 1 or 2.
                 intItem = rnd.Next(0, names.Count)
-                Dim Winners = names(intItem)
+                Dim Winner = names(intItem)
                 ' Splitting "abc|" gives "abc" and "", so index 0 is the bare name.
-                Dim winnerList() As String = Winners.Split("|")
-                Dim strWinner As String = winnerList(0).Substring(0)
-                If list.Count = 0 Then
-                    list.Add(Winners)
+                Dim winnerParts() As String = Winner.Split("|")
+                Dim strWinner As String = winnerParts(0)
+                If dpWinners.Count = 0 Then
+                    dpWinners.Add(Winner)
                 Else
-                    ' A winner already recorded is not added again, so list holds each winner
-                    ' once.
-                    Dim WinnerFound As Boolean = list.Contains(Winners)
+                    ' A winner already recorded is not added again, so dpWinners holds each
+                    ' winner once.
+                    Dim WinnerFound As Boolean = dpWinners.Contains(Winner)
                     If WinnerFound = False Then
-                        list.Add(Winners)
+                        dpWinners.Add(Winner)
                     End If
                 End If
                 ' Saved at every draw so Recover can restore the winners and keep them out of
                 ' later draws.
-                My.Settings.DPWinners = list
+                My.Settings.DPWinners = dpWinners
                 My.Settings.Save()
                 Call DapiSpeak("Drawing a Player at Random... ", 5000)
                 Call Delay(1)
@@ -170,7 +170,7 @@ Partial Public Class Form1
                 'do not include dp winner in subsequent draws
 
             Else
-                ' Reached only when every listed player is already in list.
+                ' Reached only when every listed player is already in dpWinners.
                 Dim DPCLmessage As String
                 Dim DPCLcaption As String
                 DPCLmessage = "All current players have been called. " & vbLf & "Do you want to reset the DP Caller?"
@@ -178,10 +178,10 @@ Partial Public Class Form1
 
                 Dim DPCLresult As DialogResult = MessageBox.Show(DPCLmessage, DPCLcaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                ' Answering Yes empties list, so every player can be drawn again on the next
-                ' click.
+                ' Answering Yes empties dpWinners, so every player can be drawn again on the
+                ' next click.
                 If DPCLresult = DialogResult.Yes Then
-                    list.Clear()
+                    dpWinners.Clear()
                 End If
             End If
         End If
@@ -191,7 +191,7 @@ Partial Public Class Form1
         TalkDelay = My.Settings.TalkDelay
         ESPDelay = My.Settings.ESPDelay
 
-        If list.Count = 0 Then
+        If dpWinners.Count = 0 Then
             Dim DPWmessage As String
             Dim DPWcaption As String
 
@@ -203,13 +203,11 @@ Partial Public Class Form1
         Else
             Call DapiSpeak("The DP Winners are... ", 5000)
             Call Delay(TalkDelay)
-            Dim y As String
-            For Each y In list
-                Dim s As String
-                s = y
+            Dim winner As String
+            For Each winner In dpWinners
                 ' Entries end with "|", so index 0 is the bare name.
-                Dim listTneW() As String = s.Split("|")
-                Call DapiSpeak(listTneW(0), 5000)
+                Dim winnerParts() As String = winner.Split("|")
+                Call DapiSpeak(winnerParts(0), 5000)
                 Call Delay(TalkDelay)
             Next
             Call DapiSpeak("** End of List **", 5000)
@@ -265,10 +263,10 @@ Partial Public Class Form1
                 Dim line As String
 
                 For j As Integer = 0 To ListView1.Items.Count - 1
-                    Dim lliitem As ListViewItem = ListView1.Items(j)
+                    Dim item As ListViewItem = ListView1.Items(j)
                     ' Each record is name|col1|col2| with a trailing "|". Recover reads only the first
                     ' three fields, so "abc|5|2|" gives "abc", "5" and "2".
-                    line = lliitem.Text & "|" & lliitem.SubItems(1).Text & "|" & lliitem.SubItems(2).Text & "|"
+                    line = item.Text & "|" & item.SubItems(1).Text & "|" & item.SubItems(2).Text & "|"
                     w.WriteLine(line)
 
                 Next
@@ -294,20 +292,20 @@ Partial Public Class Form1
 
             Dim line As String
 
-            Dim d() As String
+            Dim fields() As String
 
             While f.Peek <> -1
                 line = f.ReadLine()
-                Dim somelvi As ListViewItem = New ListViewItem
+                Dim item As ListViewItem = New ListViewItem
 
-                ' A line with fewer than two "|" has no d(1) or d(2) and throws. Earlier lines
-                ' stay loaded, later ones are skipped, and the recovery stops there.
-                d = line.Split("|")
-                somelvi.Text = d(0)
+                ' A line with fewer than two "|" has no fields(1) or fields(2) and throws. Earlier
+                ' lines stay loaded, later ones are skipped, and the recovery stops there.
+                fields = line.Split("|")
+                item.Text = fields(0)
 
-                ListView1.Items.Add(somelvi)
-                somelvi.SubItems.Add(d(1))
-                somelvi.SubItems.Add(d(2))
+                ListView1.Items.Add(item)
+                item.SubItems.Add(fields(1))
+                item.SubItems.Add(fields(2))
 
             End While
             f.Close()
@@ -329,7 +327,7 @@ Partial Public Class Form1
         btnListScores.Enabled = True
         ListView1.Columns(0).Text = "Players  " & ListView1.Items.Count
         ' Restores past winners so the DP Caller keeps them out of draws.
-        list = My.Settings.DPWinners
+        dpWinners = My.Settings.DPWinners
         ListView1.Sorting = SortOrder.Ascending
         lblRounds.Text = My.Settings.Rounds
         lblRound.Text = My.Settings.currentRound
@@ -396,8 +394,8 @@ Partial Public Class Form1
         ' Takes the first key in enumeration order, which need not be the lowest number.
         Dim rnum As Integer = dicRiddles.Keys.ElementAt(0)
         Dim r As RiddleClass = dicRiddles(rnum)
-        lblRiddle.Text = "Riddle: " & rnum.ToString & ""
-        lblAnswer.Text = "Answer: " & rnum.ToString & ""
+        lblRiddle.Text = "Riddle: " & rnum.ToString
+        lblAnswer.Text = "Answer: " & rnum.ToString
         rtbAnswer.Text = r.Answer
         rtbRiddle.Text = ""
         For Each item As String In r.Riddle
@@ -407,8 +405,7 @@ Partial Public Class Form1
         Next
         ' Removed before the rest is stored, so a recovered game does not reuse this riddle.
         dicRiddles.Remove(rnum)
-        Dim json As String = SerializedDictionary(dicRiddles)
-        My.Settings.Riddles = json
+        My.Settings.Riddles = SerializedDictionary(dicRiddles)
     End Sub
 
     ''' <summary>

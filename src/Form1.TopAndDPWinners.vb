@@ -492,9 +492,9 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' Each entry in list is a "|"-separated string, and only the part before the first "|" is
-        ' spoken.
-        If (list.Count = 0) Then
+        ' Each entry in dpWinners is a "|"-separated string, and only the part before the first
+        ' "|" is spoken.
+        If (dpWinners.Count = 0) Then
             Dim msg As String
             msg = "No players have been called!"
             Dim title As String
@@ -507,8 +507,8 @@ Partial Public Class Form1
             readText = "The DP Winners are... "
             DapiSpeak(readText, 5000)
             Module1.Delay(TalkDelay)
-            ' Names are read in the order they were added to list, with no sorting.
-            For Each s As String In list
+            ' Names are read in the order they were added to dpWinners, with no sorting.
+            For Each s As String In dpWinners
                 Dim strAry() As String
 
                 strAry = s.Split("|")

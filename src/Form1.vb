@@ -49,12 +49,8 @@ Partial Public Class Form1
     Public eachRound As Integer
     Dim intRound As Integer = 0
     Dim WorldNotFound As Boolean = False
-    ''' <summary>
-    ''' Declared as Object, so member calls on it are bound at run time and a misspelled member
-    ''' fails only when that line executes.
-    ''' </summary>
-    Dim names As Object = New ArrayList
-    Dim list As New ArrayList
+    Dim names As New ArrayList
+    Dim dpWinners As New ArrayList
     ''' <summary>
     ''' One shared Random is kept because new instances created in quick succession can get the same
     ''' time-based seed and repeat the same picks.
