@@ -18,9 +18,9 @@ Partial Public Class Form1
         Else
 
             ' This is a NUL-filled buffer, and its length is passed along with it.
-            Dim dosTXT = New [String](Chr(0), 32678)
-            RichTextBox1.Text = DapiGetText(dosTXT, Len(dosTXT), 5000)
-            Dim tmp As String()
+            Dim buffer As New String(ControlChars.NullChar, 32678)
+            RichTextBox1.Text = DapiGetText(buffer, Len(buffer), 5000)
+            Dim parts As String()
             Dim done = New List(Of String)
             Dim player As String
 
@@ -31,12 +31,11 @@ Partial Public Class Form1
                 Dim currLine As String = RichTextBox1.Lines(line)
                 If currLine.Contains("* Starting Round") Then Exit For
                 If currLine.StartsWith("ESP from") Then
-                    tmp = currLine.Split(":")
+                    parts = currLine.Split(":")
                     ' Drops the 9-character "ESP from " prefix. For example, "ESP from Bob: cat"
                     ' gives player "Bob" and answer "cat".
-                    player = tmp(0).Substring(9)
+                    player = parts(0).Substring(9)
                     If done.Contains(player) Then Continue For
-                    Dim found As Boolean = False
                     For i As Integer = 0 To ListView1.Items.Count - 1
                         If ListView1.Items.Item(i).Text.Trim() = player Then
                             ' Only the text between the first and second colon is kept, trimmed.
@@ -95,15 +94,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnAwardPoints_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAwardPoints.MouseClick
-        Dim answercount = 0
+        Dim whiteCount = 0
         For i As Integer = 0 To ListView1.Items.Count - 1
             Dim Litem As ListViewItem = ListView1.Items(i)
             ' Points can only be awarded once no row is left in the Window colour.
             If Litem.BackColor = SystemColors.Window Then
-                answercount += 1
+                whiteCount += 1
             End If
         Next
-        If answercount > 0 Then
+        If whiteCount > 0 Then
             Const Message As String = "There are still white answers to evaluate!"
             Const Caption As String = "Answers to Evaluate!"
             MessageBox.Show(Message, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -47,9 +47,8 @@ Partial Public Class Form1
                     ' CInt throws if the score column does not hold a whole number, and this line
                     ' is outside the Try below. Scores have no floor, so a score of 0 becomes -1.
                     iItem.SubItems(1).Text = CInt(iItem.SubItems(1).Text) - 1
-                    Dim SubPointASCIIMessage As String = "- A point has been subtracted from " & iItem.Text & "'s score -"
                     ' The spoken confirmation is sent only for players the host said Yes to.
-                    DapiSpeak(SubPointASCIIMessage, 5000)
+                    DapiSpeak("- A point has been subtracted from " & iItem.Text & "'s score -", 5000)
                 End If
 
             Next
@@ -109,8 +108,8 @@ Partial Public Class Form1
 
             Dim iReader As StreamReader
             Dim oneline As String
-            Dim iPlayer As String()
-            Dim iPlyr As String
+            Dim fields As String()
+            Dim player As String
 
             Try
 
@@ -122,14 +121,14 @@ Partial Public Class Form1
                 While iReader.Peek <> -1
                     oneline = iReader.ReadLine
 
-                    ' Chr(124) is the pipe used as the field separator when the file is written.
-                    ' Field 0 is the player name.
-                    iPlayer = oneline.Split(Chr(124))
+                    ' The pipe is the field separator when the file is written. Field 0 is the
+                    ' player name.
+                    fields = oneline.Split("|")
                     ' A blank line splits into a single empty field, so an empty string is sent to
                     ' speech for it.
-                    iPlyr = iPlayer(0)
+                    player = fields(0)
 
-                    DapiSpeak(iPlyr, 5000)
+                    DapiSpeak(player, 5000)
                     Delay(TalkDelay)
 
                 End While
@@ -179,8 +178,8 @@ Partial Public Class Form1
 
             Dim iReader As StreamReader
             Dim oneline As String
-            Dim iPlayer As String()
-            Dim iPlyr As String
+            Dim fields As String()
+            Dim player As String
 
             Try
 
@@ -190,10 +189,10 @@ Partial Public Class Form1
                 While iReader.Peek <> -1
                     oneline = iReader.ReadLine
 
-                    iPlayer = oneline.Split(Chr(124))
-                    iPlyr = iPlayer(0)
+                    fields = oneline.Split("|")
+                    player = fields(0)
 
-                    DapiSpeak(iPlyr, 5000)
+                    DapiSpeak(player, 5000)
                     Delay(TalkDelay)
 
                 End While
@@ -285,7 +284,7 @@ Partial Public Class Form1
                         listOfScoreKeeper.Reverse()
 
 
-                        Dim iPlayer As String()
+                        Dim parts As String()
 
 
                         Dim ii As Integer = 0
@@ -325,12 +324,12 @@ Partial Public Class Form1
 
                         Next
                         For Each line As String In iList
-                            ' Chr(61) is the "=" joining name and score above. A name containing
-                            ' "=" would put part of the name in iPlayer(1), and CInt would throw.
-                            iPlayer = line.Split(Chr(61))
+                            ' A name containing the "=" that joins name and score above would put
+                            ' part of the name in parts(1), and CInt would throw.
+                            parts = line.Split("=")
                             ' Trim drops the spaces from " = " before the score is converted for
                             ' the dictionary lookup.
-                            Dim t As Integer = scoreDictionary(CInt(iPlayer(1).Trim))
+                            Dim t As Integer = scoreDictionary(CInt(parts(1).Trim))
                             ' Only players whose score is shared with someone else are announced,
                             ' for example "Ann = 9  tie". A sole leader is not spoken.
                             If t > 1 Then
@@ -379,7 +378,7 @@ Partial Public Class Form1
                         listOfScoreKeeper.Reverse()
 
 
-                        Dim iPlayer As String()
+                        Dim parts As String()
 
 
                         Dim ii As Integer = 0
@@ -413,8 +412,8 @@ Partial Public Class Form1
                             End If
                         Next
                         For Each line As String In iList
-                            iPlayer = line.Split(Chr(61))
-                            Dim t As Integer = scoreDictionary(CInt(iPlayer(1).Trim))
+                            parts = line.Split("=")
+                            Dim t As Integer = scoreDictionary(CInt(parts(1).Trim))
                             If t > 1 Then
                                 StartMsg = line & "  tie"
                                 DapiSpeak(StartMsg, 5000)
@@ -459,7 +458,7 @@ Partial Public Class Form1
                         listOfScoreKeeper.Reverse()
 
 
-                        Dim iPlayer As String()
+                        Dim parts As String()
 
 
                         Dim ii As Integer = 0
@@ -497,8 +496,8 @@ Partial Public Class Form1
                             End If
                         Next
                         For Each line As String In iList
-                            iPlayer = line.Split(Chr(61))
-                            Dim t As Integer = scoreDictionary(CInt(iPlayer(1).Trim))
+                            parts = line.Split("=")
+                            Dim t As Integer = scoreDictionary(CInt(parts(1).Trim))
                             If t > 1 Then
                                 StartMsg = line & "  tie"
                                 DapiSpeak(StartMsg, 5000)
@@ -543,7 +542,7 @@ Partial Public Class Form1
                         listOfScoreKeeper.Reverse()
 
 
-                        Dim iPlayer As String()
+                        Dim parts As String()
 
 
                         Dim ii As Integer = 0
@@ -570,8 +569,8 @@ Partial Public Class Form1
 
                         Next
                         For Each line As String In iList
-                            iPlayer = line.Split(Chr(61))
-                            Dim t As Integer = scoreDictionary(CInt(iPlayer(1).Trim))
+                            parts = line.Split("=")
+                            Dim t As Integer = scoreDictionary(CInt(parts(1).Trim))
                             If t > 1 Then
                                 StartMsg = line & "  tie"
                                 DapiSpeak(StartMsg, 5000)
@@ -617,7 +616,7 @@ Partial Public Class Form1
                         listOfScoreKeeper.Reverse()
 
 
-                        Dim iPlayer As String()
+                        Dim parts As String()
 
 
                         Dim ii As Integer = 0
@@ -641,8 +640,8 @@ Partial Public Class Form1
 
                         Next
                         For Each line As String In iList
-                            iPlayer = line.Split(Chr(61))
-                            Dim t As Integer = scoreDictionary(CInt(iPlayer(1).Trim))
+                            parts = line.Split("=")
+                            Dim t As Integer = scoreDictionary(CInt(parts(1).Trim))
                             If t > 1 Then
                                 StartMsg = line & "  tie"
                                 DapiSpeak(StartMsg, 5000)
