@@ -67,7 +67,7 @@ Partial Public Class Form1
                 _scores.Reverse()
 
                 Dim prevScore As Integer = 0
-                Dim winnersListView As Integer = 0
+                Dim rank As Integer = 0
                 Dim winningList As New List(Of String)
 
                 For index As Integer = 0 To _scores.Count - 1
@@ -86,21 +86,21 @@ Partial Public Class Form1
                     If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
-                        winnersListView += 1
+                        rank += 1
                     End If
 
                     ' Only players of rank 1 to 3 are kept, and ties share a rank, so more than
                     ' three names can be read; for scores 9, 9, 6, 4, 2 the four players with 9,
                     ' 9, 6 and 4 are read.
-                    If winnersListView = 1 Then
+                    If rank = 1 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 2 Then
+                    If rank = 2 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 3 Then
+                    If rank = 3 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
@@ -173,7 +173,7 @@ Partial Public Class Form1
                 _scores.Reverse()
 
                 Dim prevScore As Integer = 0
-                Dim winnersListView As Integer = 0
+                Dim rank As Integer = 0
                 Dim winningList As New List(Of String)
 
                 For index As Integer = 0 To _scores.Count - 1
@@ -185,22 +185,22 @@ Partial Public Class Form1
                     If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
-                        winnersListView += 1
+                        rank += 1
                     End If
 
-                    If winnersListView = 1 Then
+                    If rank = 1 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 2 Then
+                    If rank = 2 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 3 Then
+                    If rank = 3 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 4 Then
+                    If rank = 4 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
@@ -264,7 +264,7 @@ Partial Public Class Form1
                 _scores.Reverse()
 
                 Dim prevScore As Integer = 0
-                Dim winnersListView As Integer = 0
+                Dim rank As Integer = 0
                 Dim winningList As New List(Of String)
 
                 For index As Integer = 0 To _scores.Count - 1
@@ -276,26 +276,26 @@ Partial Public Class Form1
                     If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
-                        winnersListView += 1
+                        rank += 1
                     End If
 
-                    If winnersListView = 1 Then
+                    If rank = 1 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 2 Then
+                    If rank = 2 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 3 Then
+                    If rank = 3 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 4 Then
+                    If rank = 4 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 5 Then
+                    If rank = 5 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
                 Next
@@ -358,7 +358,7 @@ Partial Public Class Form1
                 _scores.Reverse()
 
                 Dim prevScore As Integer = 0
-                Dim winnersListView As Integer = 0
+                Dim rank As Integer = 0
                 Dim winningList As New List(Of String)
 
                 For index As Integer = 0 To _scores.Count - 1
@@ -370,14 +370,14 @@ Partial Public Class Form1
                     If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
-                        winnersListView += 1
+                        rank += 1
                     End If
 
-                    If winnersListView = 1 Then
+                    If rank = 1 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
-                    If winnersListView = 2 Then
+                    If rank = 2 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 
@@ -443,7 +443,7 @@ Partial Public Class Form1
                 _scores.Reverse()
 
                 Dim prevScore As Integer = 0
-                Dim winnersListView As Integer = 0
+                Dim rank As Integer = 0
                 Dim winningList As New List(Of String)
 
                 For index As Integer = 0 To _scores.Count - 1
@@ -455,10 +455,10 @@ Partial Public Class Form1
                     If index = 0 Or prevScore <> CInt(_scores(index)) Then
                         prevScore = CInt(_scores(index))
 
-                        winnersListView += 1
+                        rank += 1
                     End If
 
-                    If winnersListView = 1 Then
+                    If rank = 1 Then
                         winningList.Add(_item.SubItems(0).Text & " = " & _item.SubItems(1).Text)
                     End If
 

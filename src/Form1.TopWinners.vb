@@ -30,7 +30,7 @@ Partial Public Class Form1
             ' list fails.
             DapiSpeak("The Top " & My.Settings.TopNumPlayers & " Winners are... ", 5000)
             Module1.Delay(TalkDelay)
-            Dim xlistviewitems As ListViewItem
+            Dim playerItem As ListViewItem
             Dim z As Integer
 
             Try
@@ -80,9 +80,9 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = FindItemWithScore(tempview, templist(z))
+                    playerItem = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
-                    tempview.Items.RemoveAt(xlistviewitems.Index)
+                    tempview.Items.RemoveAt(playerItem.Index)
                     ' keep track of the iterations in the ordered score list
                     If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
@@ -92,13 +92,13 @@ Partial Public Class Form1
                     ' every item is still matched and removed, but nothing is added past the third
                     ' level.
                     If scoreiteration = 1 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 2 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 3 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                 Next
                 ' loop my final list and read. 
@@ -137,7 +137,7 @@ Partial Public Class Form1
         If My.Settings.TopNumPlayers = 4 Then
             DapiSpeak("The Top " & My.Settings.TopNumPlayers & " Winners are... ", 5000)
             Module1.Delay(TalkDelay)
-            Dim xlistviewitems As ListViewItem
+            Dim playerItem As ListViewItem
             Dim z As Integer
 
             Try
@@ -171,25 +171,25 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = FindItemWithScore(tempview, templist(z))
+                    playerItem = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
-                    tempview.Items.RemoveAt(xlistviewitems.Index)
+                    tempview.Items.RemoveAt(playerItem.Index)
                     ' keep track of the iterations in the ordered score list
                     If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
                     If scoreiteration = 1 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 2 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 3 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 4 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                 Next
                 ' loop my final list and read. 
@@ -221,7 +221,7 @@ Partial Public Class Form1
         If My.Settings.TopNumPlayers = 5 Then
             DapiSpeak("The Top " & My.Settings.TopNumPlayers & " Winners are... ", 5000)
             Module1.Delay(TalkDelay)
-            Dim xlistviewitems As ListViewItem
+            Dim playerItem As ListViewItem
             Dim z As Integer
 
             Try
@@ -255,28 +255,28 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = FindItemWithScore(tempview, templist(z))
+                    playerItem = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
-                    tempview.Items.RemoveAt(xlistviewitems.Index)
+                    tempview.Items.RemoveAt(playerItem.Index)
                     ' keep track of the iterations in the ordered score list
                     If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
                     If scoreiteration = 1 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 2 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 3 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 4 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 5 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                 Next
                 ' loop my final list and read. 
@@ -309,7 +309,7 @@ Partial Public Class Form1
 
             DapiSpeak("The Top " & My.Settings.TopNumPlayers & " Winners are... ", 5000)
             Module1.Delay(TalkDelay)
-            Dim xlistviewitems As ListViewItem
+            Dim playerItem As ListViewItem
             Dim z As Integer
 
             Try
@@ -342,19 +342,19 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = FindItemWithScore(tempview, templist(z))
+                    playerItem = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
-                    tempview.Items.RemoveAt(xlistviewitems.Index)
+                    tempview.Items.RemoveAt(playerItem.Index)
                     ' keep track of the iterations in the ordered score list
                     If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
                     If scoreiteration = 1 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                     If scoreiteration = 2 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                 Next
                 ' loop my final list and read. 
@@ -388,7 +388,7 @@ Partial Public Class Form1
             ' Singular wording, unlike the other branches.
             DapiSpeak("The Top " & My.Settings.TopNumPlayers & " Winner is... ", 5000)
             Module1.Delay(TalkDelay)
-            Dim xlistviewitems As ListViewItem
+            Dim playerItem As ListViewItem
             Dim z As Integer
 
             Try
@@ -421,16 +421,16 @@ Partial Public Class Form1
                 ' loop the arraylist of scores in my newly sorted order
                 For z = 0 To templist.Count - 1
                     ' get tempview listview item
-                    xlistviewitems = FindItemWithScore(tempview, templist(z))
+                    playerItem = FindItemWithScore(tempview, templist(z))
                     ' remove it from list, not needed anymore
-                    tempview.Items.RemoveAt(xlistviewitems.Index)
+                    tempview.Items.RemoveAt(playerItem.Index)
                     ' keep track of the iterations in the ordered score list
                     If z = 0 Or prevscore <> CInt(templist(z)) Then
                         prevscore = templist(z)
                         scoreiteration += 1
                     End If
                     If scoreiteration = 1 Then
-                        mylist.Add(xlistviewitems.SubItems(0).Text & " = " & xlistviewitems.SubItems(1).Text)
+                        mylist.Add(playerItem.SubItems(0).Text & " = " & playerItem.SubItems(1).Text)
                     End If
                 Next
                 ' loop my final list and read. 
