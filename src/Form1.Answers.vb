@@ -40,7 +40,7 @@ Partial Public Class Form1
                         If ListView1.Items.Item(i).Text.Trim() = player Then
                             ' Only the text between the first and second colon is kept, trimmed.
                             ' For example, "ESP from Bob: 3:15" gives "3".
-                            Dim answer As String = currLine.Split(":")(1).Trim
+                            Dim answer As String = parts(1).Trim
                             ' Registration replies leave the inner loop before done.Add, so an
                             ' older real answer from the same player further up can still be
                             ' picked up.
